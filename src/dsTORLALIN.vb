@@ -1,0 +1,2 @@
+Partial Class dsTORLALIN
+End Class
