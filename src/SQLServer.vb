@@ -141,7 +141,7 @@ Module sqlServer
             ' Quotes are doubled for the string literal; in bracketed identifiers below, ] is
             ' doubled.
             CheckDatabase = New clsMultiDS("SELECT [name] FROM sysdatabases where name='" & newSQLConn.db.Replace("'", "''") & "'", "sysdatabases", servConn, False, Nothing, False)
-            Dim ds As DataTable = CheckDatabase.get_DataTable("sysdatabases")
+            Dim ds As DataTable = CheckDatabase.DataTable("sysdatabases")
             If ds.Rows.Count > 0 Then
                 MsgBox("Datenbank schon vorhanden", MsgBoxStyle.Information, header)
                 Return Nothing
@@ -274,7 +274,7 @@ Module sqlServer
     Friend Sub checkSQLDatabase()
         ' WHERE 1=2 returns the schema with no rows, enough to test for a column.
         Dim ds As New clsMultiDS("Select * from elakte WHERE 1=2", "Elakte", hpr5Conn, False, Nothing, False)
-        Dim dt As DataTable = ds.get_DataTable("elakte")
+        Dim dt As DataTable = ds.DataTable("elakte")
         If Not dt.Columns.Contains("SQLBestand") Then
             hpr5Conn.callSQL("ALTER TABLE elAKTE add SQLBestand bigint", True, False)
         End If
@@ -313,8 +313,8 @@ Module sqlServer
             End Try
             Dim dsSQL = New clsMultiDS("Select * from " + tableName, tableName, locConn, False, Nothing, False)
 
-            Dim dtAccess As DataTable = dsAccess.get_DataTable(tableName)
-            Dim dtSQL As DataTable = dsSQL.get_DataTable(tableName)
+            Dim dtAccess As DataTable = dsAccess.DataTable(tableName)
+            Dim dtSQL As DataTable = dsSQL.DataTable(tableName)
             For Each drAccess As DataRow In dtAccess.Rows
                 Dim drSQL As DataRow = dtSQL.NewRow
                 For Each col In dtAccess.Columns
@@ -348,8 +348,8 @@ Module sqlServer
         Dim dsAccess As New clsMultiDS("Select * from bhtarif", "bhtarif", connAccess, False, Nothing, False)
         Dim dsSQL = New clsMultiDS("Select * from bhtarif", "bhtarif", connSQL, False, Nothing, False)
 
-        dtAccess = dsAccess.get_DataTable("bhtarif")
-        dtSQL = dsSQL.get_DataTable("bhtarif")
+        dtAccess = dsAccess.DataTable("bhtarif")
+        dtSQL = dsSQL.DataTable("bhtarif")
         For Each drAccess As DataRow In dtAccess.Rows
             ' The row is saved at once so that SQL Server assigns its id. copyBeihilfeWerte then
             ' looks that id up by name, because it can differ from the Access id.
@@ -359,7 +359,7 @@ Module sqlServer
             drSQL.ItemArray = drAccess.ItemArray
             dtSQL.Rows.Add(drSQL)
             dsSQL.Update("bhtarif")
-            Dim dtBeihilfeWert As DataTable = New clsMultiDS("Select * from bhtwerte WHERE bhtid=" & drAccess("id"), "bhtWerte", connAccess, False, Nothing, False).get_DataTable("bhtWerte")
+            Dim dtBeihilfeWert As DataTable = New clsMultiDS("Select * from bhtwerte WHERE bhtid=" & drAccess("id"), "bhtWerte", connAccess, False, Nothing, False).DataTable("bhtWerte")
             copyBeihilfeWerte(connSQL, connAccess, drSQL.Item("Name"), dtBeihilfeWert)
         Next
 
@@ -373,12 +373,12 @@ Module sqlServer
         Dim tblId As Integer
 
         Dim dsSQL As New clsMultiDS("Select id from bhtarif WHERE name='" + bhName.Replace("'", "''") + "'", "bhttarif", connSQL, False, Nothing, False)
-        dtSQL = dsSQL.get_DataTable("bhttarif")
+        dtSQL = dsSQL.DataTable("bhttarif")
         ' Tariff names must be unique. The first match is taken, and an empty result throws.
         tblId = dtSQL.Rows(0).Item("id")
 
         dsSQL.Add("Select * from bhtWerte", "bhtWerte", False, Nothing, False)
-        dtSQL = dsSQL.get_DataTable("bhtWerte")
+        dtSQL = dsSQL.DataTable("bhtWerte")
         For Each drMdb In dtWert.Rows
             drSQL = dtSQL.NewRow
             ' The loop runs over the SQL columns, so every one of them must exist in the Access
@@ -401,7 +401,7 @@ Module sqlServer
         Try
 
             CheckDatabase = New clsMultiDS("SELECT [name] FROM sysdatabases order by name", "sysdatabases", hpr5Conn, False, Nothing, True)
-            dt = CheckDatabase.get_DataTable("sysdatabases")
+            dt = CheckDatabase.DataTable("sysdatabases")
 
             For Each dr As DataRow In dt.Rows
                 Try
@@ -452,11 +452,11 @@ Module sqlServer
                 hpr5Conn.CloseConn()
             End If
             GC.Collect()
-            Dim ds As DataTable = New clsMultiDS("RESTORE FILELISTONLY FROM DISK = '" + bakupfile.Replace("'", "''") + "' WITH FILE = 1", "X", hpr5Conn, False, Nothing, False).get_DataTable("x")
+            Dim ds As DataTable = New clsMultiDS("RESTORE FILELISTONLY FROM DISK = '" + bakupfile.Replace("'", "''") + "' WITH FILE = 1", "X", hpr5Conn, False, Nothing, False).DataTable("x")
             ' The MOVE targets are the data and log file paths of the database hpr5Conn points at.
             ' They are looked up here, before the connection moves to master.
             Dim sqlStr = "SELECT db.name AS DBName,(select mf.Physical_Name FROM sys.master_files mf where mf.type_desc = 'ROWS' and db.database_id = mf.database_id ) as DataFile,(select mf.Physical_Name FROM sys.master_files mf where mf.type_desc = 'LOG' and db.database_id = mf.database_id ) as LogFile FROM sys.databases db WHERE db.name='" + hpr5Conn.db.Replace("'", "''") + "'"
-            Dim dt As DataTable = New clsMultiDS(sqlStr, "X", hpr5Conn, False, Nothing, False).get_DataTable("X")
+            Dim dt As DataTable = New clsMultiDS(sqlStr, "X", hpr5Conn, False, Nothing, False).DataTable("X")
             killConnections(dbName, hpr5Conn.Conn)
             ' Switch this connection to master so it is not itself using the database being
             ' replaced. Otherwise RESTORE cannot get exclusive access.
@@ -540,7 +540,7 @@ Module sqlServer
                     Return False
                 End If
                 ds = New clsMultiDS("sp_helpuser", "sp_helpuser", hpr5SQLConn, True, Nothing, False)
-                dt = ds.get_DataTable("sp_helpuser")
+                dt = ds.DataTable("sp_helpuser")
                 Dim blnFound As Boolean = False
                 For Each dr As DataRow In dt.Rows
                     ' Appending "" turns DBNull into an empty string before comparing.
@@ -559,7 +559,7 @@ Module sqlServer
                 End If
             Loop
             ds = New clsMultiDS("SELECT name FROM master.sys.syslogins WHERE name='" + frmNewLogin.txtUser.Text.Replace("'", "''") + "'", "syslogins", hpr5SQLConn, False, Nothing, False)
-            dt = ds.get_DataTable("syslogins")
+            dt = ds.DataTable("syslogins")
             ' A server login is created only if none exists. A backslash marks a Windows account,
             ' which takes no password.
             If dt.Rows.Count = 0 Then

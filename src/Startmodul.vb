@@ -1,89 +1,215 @@
-Public Module Startmodul
+Option Strict Off
+Option Explicit On
 
-    Enum licenceState
-        ok
-        abgelaufen
-        ungültig
-        falscherBaustein
-    End Enum
+Imports System.Runtime.InteropServices
+Imports SyraVan.functions
 
-    Public Function doCheckLicence(ByVal licence As String, ByVal _baustein As String) As licenceState
+Module Startmodul
+    Friend exportfunktion As Boolean = True
+#Region "Check Database"
 
+    Friend Function checkDatabases(hpr5Conn As clsConn, repairVN As Integer) As Boolean
 
-        Dim licence_check As New clsLicenceChecker()
-
-        If licence_check.checkLicence(licence, _baustein) Then
-            Return licenceState.ok
-        Else
-
-            ' A failed check is classified by LicenceRental: no date means invalid, a past date
-            ' means expired, and any other date means wrong module.
-            If licence_check.LicenceRental = Nothing Then
-                Return licenceState.ungültig
-            Else
-                If licence_check.LicenceRental < Date.Now Then
-                    Return licenceState.abgelaufen
-                Else
-                    Return licenceState.falscherBaustein
-                End If
-            End If
-
-        End If
     End Function
+#End Region
+
+#Region "Check Licence"
 
     ''' <summary>
-    ''' Name and firm must be non-blank before the licence itself is checked.
+    ''' Returns False for a Nothing or empty key and for any exception. The global licence values
+    ''' are written before the module check, so they are already replaced when that check fails.
     ''' </summary>
-    Public Function checkLicenceEingabe(ByVal txtLicence As TextBox, ByVal txtBenutzerName As TextBox, ByVal txtBenutzerFirma As TextBox, ByVal titel As String, ByVal releaseno As Integer) As Boolean
+    Private Function readLicenceProperties(licence As String, propertie As Integer) As Boolean
+        Dim myLicence As lizenz = New lizenz
 
-        Dim myForm As frmBestand = exportBaustein.globFrmBestand
-        If Trim(txtBenutzerName.Text) = "" Then
-            txtBenutzerName.Focus()
-            MsgBox("Benutzername angeben", MsgBoxStyle.Information, Baustein.header)
-            ' Each early return ends the form's wait mode.
-            myForm.screenwait(False)
-            Return False
-        End If
+        System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
 
-        If Trim(txtBenutzerFirma.Text) = "" Then
-            txtBenutzerFirma.Focus()
-            MsgBox("Firma angeben", MsgBoxStyle.Information, Baustein.header)
-            myForm.screenwait(False)
-            Return False
-        End If
-        Dim licence_check As New clsLicenceChecker()
+        ' Returning from inside Try still runs Finally, so the wait cursor is reset on every exit.
+        Try
+            If licence Is Nothing Then Return False
+            If licence.Length = 0 Then Return False
 
-        If Not licence_check.checkLicence(txtLicence.Text, txtBenutzerName.Text, txtBenutzerFirma.Text, titel, Baustein.globBaustein) Then
-            If licence_check.LicenceRental = Nothing Then
-                txtLicence.Focus()
-                MsgBox("Die Lizenz ist ungültig / wurde nicht gefunden." & vbNewLine & vbNewLine &
-                       "Bitte setzen Sie sich mit uns in Verbindung.", MsgBoxStyle.Exclamation, Baustein.header)
-            Else
-                txtLicence.Focus()
+            myLicence.extract_lizinfo(licence.Trim)
+            With myLicence
+                PrConst.customer = .customer
+                ' A value CInt cannot convert throws here, and the Catch turns that into False.
+                GlobalVars.noOfLicences = CInt(.NoOfLicences)
+                GlobalVars.licensString = licence.Trim
 
-                ' Here only a date still in the future counts as not valid; a date equal to now or
-                ' earlier is reported as expired.
-                If licence_check.LicenceRental > Date.Now Then
-                    MsgBox("Diese Lizenz ist nicht gültig.", MsgBoxStyle.Exclamation, Baustein.header)
+                If .isDemo Then
+                    GlobalVars.isDemoLizenz = True
                 Else
-                    MsgBox("Ihre Lizenz ist abgelaufen." & vbNewLine & vbNewLine &
-                           "Bitte setzen Sie sich mit uns in Verbindung.", MsgBoxStyle.Exclamation, Baustein.header)
+                    GlobalVars.isDemoLizenz = False
                 End If
 
-            End If
-            Return False
-        Else
+                PrConst.customer = myLicence.customer
+                Select Case myLicence.customer.ToLower
+                    Case "bvkm"
+                    Case "torlalin"
+                    Case "imfb"
+                    Case "gfsm"
+                    Case "kvbw"
+                End Select
+                ' The checks below run in order 8, 7, 9, so the last table flag that is set wins.
+                ' If 7 and 9 are both set, the default is Heubeck2018G. If none is set, it stays
+                ' Demorichttafel.
+                PrConst.defaultRichttafel = "Demorichttafel"
 
-            ' The demo flag changes only after a passed check; a failed entry keeps the previous
-            ' value.
-            If licence_check.isDemoLicence(txtLicence.Text) Then
-                GlobalVars.isDemoLizenz = True
-            Else
-                GlobalVars.isDemoLizenz = False
-            End If
+                If myLicence.PropertiesAsBool(8) = True Then
+                    GlobalVars.globRT98Tafel = True
+                    PrConst.defaultRichttafel = "Heubeck1998"
+                Else
+                    GlobalVars.globRT98Tafel = False
+                End If
 
-            Return True
-        End If
+                If myLicence.PropertiesAsBool(7) = True Then
+                    GlobalVars.globRT2005G = True
+                    PrConst.defaultRichttafel = "Heubeck2005G"
+                Else
+                    GlobalVars.globRT2005G = False
+                End If
+
+                If myLicence.PropertiesAsBool(9) = True Then
+                    GlobalVars.globRT2018G = True
+                    PrConst.defaultRichttafel = "Heubeck2018G"
+                Else
+                    GlobalVars.globRT2018G = False
+                End If
+
+                ' Alle Datenbestimmten Prüfungen müssen hier erfolgen
+                If Not myLicence.PropertiesAsBool(propertie) Then Return False
+
+                If myLicence.PropertiesAsBool(6) = True Then
+                Else
+                End If
+
+                If myLicence.PropertiesAsBool(22) = True Then
+                End If
+
+                If myLicence.PropertiesAsBool(17) = True Then
+                End If
+
+                If myLicence.PropertiesAsBool(14) = True Then
+                End If
+
+                If myLicence.PropertiesAsBool(5) = True Then
+                End If
+
+                If myLicence.PropertiesAsBool(13) = True Then
+                End If
+
+                If myLicence.PropertiesAsBool(15) = True Then
+                End If
+
+                If myLicence.PropertiesAsBool(16) = True Then
+                End If
+
+                If myLicence.PropertiesAsBool(9) = True Then
+                End If
+
+                If myLicence.PropertiesAsBool(10) = True Then
+
+                End If
+
+                If myLicence.PropertiesAsBool(11) = True Then
+
+                End If
+
+                If myLicence.PropertiesAsBool(4) = True Then
+
+                End If
+                If myLicence.PropertiesAsBool(12) = True Then
+
+                End If
+
+                Return True
+            End With
+
+        Catch ex As Exception
+
+        Finally
+            System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
+        End Try
+        Return False
     End Function
+
+    <ComVisible(False)> Enum licenceState
+        abgelaufen = 0
+        demo = 1
+        ok = 2
+        ungültig = 3
+        falscherBaustein = 4
+    End Enum
+    ''' <summary>
+    ''' Returns only ungültig, abgelaufen, falscherBaustein or ok. Any exception gives ungültig.
+    ''' </summary>
+    Friend Function doCheckLicence(ByVal licence As String, BausteinOption As Integer) As licenceState
+        Try
+
+            Dim t As Boolean = False
+            Dim lic As lizenz = New lizenz
+
+            ' Appending "" turns a Nothing key into an empty string before the check.
+            t = lic.CheckLicence(licence & "", "HPRB", True)
+
+            If Not t Then Return licenceState.ungültig
+            ' Expiry is tested only after the key has passed the check, and before the module
+            ' property is read.
+            If lic.Expired() Then Return licenceState.abgelaufen
+            If t Then
+                If Not readLicenceProperties(licence, BausteinOption) Then
+                    Return licenceState.falscherBaustein
+                Else
+                    Return licenceState.ok
+                End If
+            End If
+        Catch ex As Exception
+        End Try
+
+        Return licenceState.ungültig
+    End Function
+
+
+    Friend Function checkLicenceEingabe(txtLicence As TextBox, txtBenutzerName As TextBox, txtBenutzerFirma As TextBox, bausteinName As String, bausteinOption As Integer) As Boolean
+        If txtLicence.Text.Trim.Length = 0 Then
+            Call MsgBox("Bitte geben Sie die Lizenz von Ihrer Urkunde in das Feld ein.", MsgBoxStyle.Information, Baustein.header)
+            txtLicence.Focus()
+            Return False
+        End If
+        If txtBenutzerName.Text.Trim.Length = 0 Then
+            Call MsgBox("Bitte geben Sie den Benutzernamen an, auf den die Lizenz ausgestellt ist.", MsgBoxStyle.Information, Baustein.header)
+            txtBenutzerName.Focus()
+            Return False
+        End If
+
+        ' The trimmed key is passed, which matches what is stored in Settings below.
+        Select Case doCheckLicence(txtLicence.Text.Trim, bausteinOption)
+            Case licenceState.abgelaufen
+                Call MsgBox("Diese Lizenz ist abgelaufen.", MsgBoxStyle.Exclamation, Baustein.header)
+                txtLicence.Focus()
+                Return False
+            Case licenceState.ungültig, licenceState.falscherBaustein
+                Call MsgBox("Diese Lizenz ist nicht für " & bausteinName & " gültig.", MsgBoxStyle.Information, Baustein.header)
+                txtLicence.Focus()
+                Return False
+
+            Case licenceState.demo, licenceState.ok
+                ' A blank company field leaves the earlier Settings.firma unchanged.
+                If txtBenutzerFirma.Text.Trim.Length > 0 Then Settings.firma = txtBenutzerFirma.Text.Trim
+                Settings.registrierterBenutzerName = txtBenutzerName.Text.Trim
+                Settings.licenceString = txtLicence.Text.Trim
+                ' Settings have already been written at this point, so they stay set even if this
+                ' check fails. This call reads the licence properties again and overwrites the
+                ' same global values.
+                If Not SyraVan.Startmodul.readLicenceProperties(Settings.licenceString, 2) Then
+                    Call MsgBox("Diese Lizenz ist für die " & bausteinName & " nicht gültig", MsgBoxStyle.Information, Baustein.header)
+                    Return False
+                End If
+
+                Return True
+        End Select
+
+    End Function
+#End Region
 
 End Module

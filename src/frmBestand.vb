@@ -212,7 +212,7 @@ Public Class frmBestand
             ' The Stichtag comes from the first row; an empty table, a missing column or a failed
             ' query falls back to the system parameter.
             Dim stichtagDS = New clsMultiDS("SELECT * FROM RechengrundlagenAllgemein", "RechengrundlagenAllgemein", GlobalVars.hpr5Conn)
-            Return stichtagDS.get_DataTable("RechengrundlagenAllgemein").Rows(0).Item("Stichtag")
+            Return stichtagDS.DataTable("RechengrundlagenAllgemein").Rows(0).Item("Stichtag")
         Catch ex As Exception
             Return getSysPar("Stichtag")
         End Try

@@ -1,5 +1,10 @@
 <System.Runtime.InteropServices.ComVisible(False)> _
 Friend Class lizenz
+    Friend Enum e_Property
+        beamtenversion
+        enterprise
+    End Enum
+
     Private PROPERTYLEN As Integer = 3
     Friend Property Licencestring() As String
         Get
@@ -343,7 +348,7 @@ L0:
     Private Sub SaveSettingLicenceDate(ByVal vLDate As Date)
         Dim tmp As String
         Dim D As String, M As String, Y As String
-        D = Format(Day(vLDate), "0000")
+        D = Format(DateAndTime.Day(vLDate), "0000")
         M = Format(Month(vLDate), "0000")
         Y = Format(Year(vLDate), "0000")
         tmp = D & M & Y
