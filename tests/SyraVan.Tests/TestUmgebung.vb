@@ -14,7 +14,32 @@ Module TestUmgebung
         Registry.CurrentUser.CreateSubKey("Software\Qualelio Information GmbH\HPR5Export\Application").DeleteValue("Licence", False)
         Directory.SetCurrentDirectory(AppDomain.CurrentDomain.BaseDirectory)
         SyraVan.My.Settings.Reset()
+        SyraVan.My.Settings.SettingsUpgraded = True
+        HPRDB.provider.Clear()
     End Sub
+
+    ''' <summary>A new sample Bestand, made from stubs/sample-bestand.sql.</summary>
+    Friend Function beispielBestand() As String
+        Dim datei = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N") & ".accdb")
+        Using db As New Mono.Data.Sqlite.SqliteConnection("Data Source=" & datei)
+            db.Open()
+            Using befehl = db.CreateCommand()
+                befehl.CommandText = File.ReadAllText(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "sample-bestand.sql"))
+                befehl.ExecuteNonQuery()
+            End Using
+        End Using
+        Return datei
+    End Function
+
+    ''' <summary>Opens a new sample Bestand as the program does, with the providers that Load registers.</summary>
+    Friend Function bestandOeffnen() As String
+        vorbereiten()
+        HPRDB.provider.Add(providerFactory.AdoNetProvider.JET, "mdb")
+        HPRDB.provider.Add(providerFactory.AdoNetProvider.OLEDB, "accdb")
+        Dim datei = beispielBestand()
+        Assert.True(exportBaustein.openAccessDB(datei))
+        Return datei
+    End Function
 
     Friend Function steuerelement(Of T As Control)(form As Form, name As String) As T
         Return DirectCast(form.Controls.Find(name, True)(0), T)
