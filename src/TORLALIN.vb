@@ -43,7 +43,7 @@ Module TORLALIN
         Dim clsTemp As clsMultiDS
         Dim exErg As Exception
         Try
-            clsTemp = New clsMultiDS("SELECT RUFaktor FROM RechnengrundlagenAllgemein", "RechnengrundlagenAllgemein", GlobalVars.hpr5Conn, False, Nothing, False)
+            clsTemp = New clsMultiDS("SELECT RUFaktor FROM RechengrundlagenAllgemein", "RechnengrundlagenAllgemein", GlobalVars.hpr5Conn, False, Nothing, False)
             If clsTemp.DataTable("RechnengrundlagenAllgemein").Rows.Count <> 0 Then
 
                 bufGehSt = clsTemp.DataTable("RechnengrundlagenAllgemein").Rows(0).Item(0)

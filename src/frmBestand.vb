@@ -408,7 +408,7 @@ Public Class frmBestand
         End Try
 
     End Sub
-    Private Sub cmdStart_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdStart.Click
+    Private Sub cmdStart_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdStart.Click, mnuExportStart.Click
         If chkStichtagAsFolder.Checked Then
             ' The Stichtag text becomes a subfolder name, e.g. "31.12.2023" gives "31.12.2023\".
             exportBaustein.stichtag = txtBerechnungsstichtag.Text & "\"
@@ -437,7 +437,7 @@ Public Class frmBestand
 
     Private Sub BackgroundWorker1_RunWorkerCompleted(ByVal sender As Object, ByVal e As RunWorkerCompletedEventArgs) Handles BackgroundWorker1.RunWorkerCompleted
 
-        Call screenwait(False)
+        Call screenwait(False, StatusStripInfo.Text)
 
         If (GlobalVars.hpr5Conn IsNot Nothing) AndAlso Not GlobalVars.hpr5Conn.isClosed Then
             ' This runs on the UI thread after the export thread has ended, so the connection is
@@ -471,7 +471,7 @@ Public Class frmBestand
             Me.Cursor = Cursors.Default
             GlobalVars.glob_break = True
             cmdCancel.Enabled = False
-            StatusStripInfo.Text = ""
+            StatusStripInfo.Text = text
         End If
 
     End Sub
@@ -525,7 +525,7 @@ Public Class frmBestand
         chkGetrennt.Checked = mysettings.crxGetrennt
         chkPDF.Checked = mysettings.pdf
         chkXLS.Checked = mysettings.xls
-        cmbReports.Text = mysettings.LetzterReport
+        cmbReports.Text = mysettings.LetzterReport.Replace("Reports/", "")
 
         chkDruckDatum.Checked = mysettings.crxDruckdatum
 

@@ -1,6 +1,7 @@
 ' Stand-in for the report viewer form of the report viewer library (see ReportVerwaltung.vb):
 ' it keeps what it is given and writes, instead of a rendered report, a plain text file naming
-' the report, its filters and parameters and the rows of each data set handed to it.
+' the report, its filters and parameters and the rows of each data set handed to it, each
+' row as column=value for its non-null values.
 Imports System.Text
 
 Namespace FastReportViewer
@@ -99,7 +100,11 @@ Namespace FastReportViewer
                 For Each table As DataTable In ds.Tables
                     text.AppendLine("Tabelle " & table.TableName)
                     For Each row As DataRow In table.Rows
-                        text.AppendLine(String.Join(";", Array.ConvertAll(row.ItemArray, Function(v) Convert.ToString(v))))
+                        Dim werte As New List(Of String)
+                        For Each column As DataColumn In table.Columns
+                            If Not row.IsNull(column) Then werte.Add(column.ColumnName & "=" & Convert.ToString(row(column)))
+                        Next
+                        text.AppendLine(String.Join("; ", werte))
                     Next
                 Next
             Next

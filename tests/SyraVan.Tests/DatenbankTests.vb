@@ -3,10 +3,11 @@ Imports SyraVan
 
 Public Class DatenbankTests
     <Fact>
-    Public Sub Start_mitLetzterDatenbank_oeffnetBestandUndZeigtStichtag()
+    Public Sub Start_mitLetztenEinstellungen_oeffnetBestandUndWaehltListe()
         TestUmgebung.vorbereiten()
         Dim datei = beispielBestand()
         SyraVan.My.Settings.LetzteDatenbank = datei
+        SyraVan.My.Settings.LetzterReport = "Reports/Hochrechnung.frx"
         Dim form As New frmBestand
         Try
             form.Show()
@@ -15,6 +16,7 @@ Public Class DatenbankTests
             Assert.Equal(datei, steuerelement(Of TextBox)(form, "txtDatenbank").Text)
             Assert.Equal("31.12.2024", steuerelement(Of TextBox)(form, "txtBerechnungsstichtag").Text)
             Assert.Equal(datei, GlobalVars.DATA_MDB)
+            Assert.Equal("Hochrechnung.frx", steuerelement(Of ComboBox)(form, "cmbReports").Text)
         Finally
             form.Dispose()
         End Try
