@@ -8,7 +8,6 @@ Namespace FastReportViewer
     Public Class ReportElement
         Public Property Name As String
         Public Property Kategorie As String
-        Public Property Path As String
 
         Public Overrides Function ToString() As String
             Return Name
@@ -28,7 +27,7 @@ Namespace FastReportViewer
             For Each file In Directory.GetFiles(folder(reportPath), "*.frx")
                 Dim doc As New XmlDocument
                 doc.Load(file)
-                Dim element As New ReportElement With {.Name = System.IO.Path.GetFileName(file), .Path = file,
+                Dim element As New ReportElement With {.Name = System.IO.Path.GetFileName(file),
                     .Kategorie = doc.DocumentElement.GetAttribute("Kategorie")}
                 If Not reports.ContainsKey(element.Kategorie) Then reports(element.Kategorie) = New List(Of ReportElement)
                 reports(element.Kategorie).Add(element)
@@ -36,9 +35,10 @@ Namespace FastReportViewer
             Return reports
         End Function
 
-        Friend Shared Function folder(reportPath As String) As String
-            If reportPath = "" Then Return System.IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Reports")
-            Return reportPath
+        ''' <summary>A relative path, and an empty one as "Reports", is taken beside the program.</summary>
+        Private Shared Function folder(reportPath As String) As String
+            Dim programm = System.IO.Path.GetDirectoryName(GetType(ReportVerwaltung).Assembly.Location)
+            Return System.IO.Path.Combine(programm, If(reportPath = "", "Reports", reportPath))
         End Function
     End Class
 

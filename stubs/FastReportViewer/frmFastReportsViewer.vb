@@ -80,7 +80,7 @@ Namespace FastReportViewer
         ''' <summary>Picks the report of the report folder by its file name.</summary>
         Public Sub changeListBox(name As String)
             Report = Nothing
-            For Each list In ReportVerwaltung.loadReports(ReportVerwaltung.folder(ReportFolder), "").Values
+            For Each list In ReportVerwaltung.loadReports(ReportFolder, "").Values
                 Report = If(Report, list.Find(Function(r) r.Name = name))
             Next
             If Report Is Nothing Then Throw New ArgumentException("Bericht '" & name & "' nicht gefunden")

@@ -8,11 +8,13 @@ Imports SyraVan
 ''' What the HPR main program leaves on a machine (its registry path) and no stored licence.
 ''' </summary>
 Module TestUmgebung
+    Friend ReadOnly testOrdner As String = Path.GetDirectoryName(GetType(TestUmgebung).Assembly.Location)
+
     Friend Sub vorbereiten()
         Dim hpr = Registry.CurrentUser.CreateSubKey("Software\Qualelio Information GmbH\Pensionsrückstellung V.5\Application")
-        hpr.SetValue("hpr6ApplicPath", AppDomain.CurrentDomain.BaseDirectory)
+        hpr.SetValue("hpr6ApplicPath", testOrdner)
         Registry.CurrentUser.CreateSubKey("Software\Qualelio Information GmbH\HPR5Export\Application").DeleteValue("Licence", False)
-        Directory.SetCurrentDirectory(AppDomain.CurrentDomain.BaseDirectory)
+        Directory.SetCurrentDirectory(testOrdner)
         SyraVan.My.Settings.Reset()
         SyraVan.My.Settings.SettingsUpgraded = True
         HPRDB.provider.Clear()
@@ -24,7 +26,7 @@ Module TestUmgebung
         Using db As New Mono.Data.Sqlite.SqliteConnection("Data Source=" & datei)
             db.Open()
             Using befehl = db.CreateCommand()
-                befehl.CommandText = File.ReadAllText(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "sample-bestand.sql"))
+                befehl.CommandText = File.ReadAllText(Path.Combine(testOrdner, "sample-bestand.sql"))
                 befehl.ExecuteNonQuery()
             End Using
         End Using
