@@ -608,7 +608,12 @@ Public Class frmBestand
     End Sub
 
     Private Sub cmdOpen_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdOpen.Click
-        System.Diagnostics.Process.Start(txtExpoPfad.Text)
+        ' Mono's shell execute cannot open a folder: off Windows the desktop's opener gets it.
+        If Environment.OSVersion.Platform = PlatformID.Unix Then
+            System.Diagnostics.Process.Start("xdg-open", """" & txtExpoPfad.Text & """")
+        Else
+            System.Diagnostics.Process.Start(txtExpoPfad.Text)
+        End If
     End Sub
 
     ''' <summary>

@@ -69,4 +69,27 @@ Public Class ExportTests
         Assert.Equal({"ReportsHochrechnung_2024.pdf"}, Directory.GetFiles(ordner).Select(Function(d) Path.GetFileName(d)))
         Assert.Contains("Kategorie: Bestand; Bestand=-1; Mandant=0; Person=0", File.ReadAllText(Path.Combine(ordner, "ReportsHochrechnung_2024.pdf")))
     End Sub
+
+    <Fact>
+    Public Sub PfadOeffnen_vorhandenerOrdner_gibtIhnWeiterUndProgrammLaeuftWeiter()
+        TestUmgebung.vorbereiten()
+        Dim form As New frmBestand
+        Try
+            form.Show()
+            Application.DoEvents()
+            steuerelement(Of Panel)(form, "pnlLizenz").Visible = False
+            Dim oeffnen = steuerelement(Of Button)(form, "cmdOpen")
+            Dim pfad = steuerelement(Of TextBox)(form, "txtExpoPfad")
+
+            pfad.Text = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"))
+            Assert.False(oeffnen.Enabled)
+            pfad.Text = Path.GetTempPath()
+            Assert.True(oeffnen.Enabled)
+            oeffnen.PerformClick()
+            Application.DoEvents()
+            Assert.True(form.Visible)
+        Finally
+            form.Dispose()
+        End Try
+    End Sub
 End Class
