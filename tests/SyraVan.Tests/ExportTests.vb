@@ -13,9 +13,7 @@ Public Class ExportTests
         Dim ausgabe = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"))
         Dim form As New frmBestand
         Try
-            form.Show()
-            Application.DoEvents()
-            steuerelement(Of Panel)(form, "pnlLizenz").Visible = False
+            hinterDerLizenzZeigen(form)
             Dim start = steuerelement(Of Button)(form, "cmdStart")
             start.Enabled = True
             steuerelement(Of TextBox)(form, "txtExpoPfad").Text = ausgabe
@@ -75,9 +73,7 @@ Public Class ExportTests
         TestUmgebung.vorbereiten()
         Dim form As New frmBestand
         Try
-            form.Show()
-            Application.DoEvents()
-            steuerelement(Of Panel)(form, "pnlLizenz").Visible = False
+            hinterDerLizenzZeigen(form)
             Dim oeffnen = steuerelement(Of Button)(form, "cmdOpen")
             Dim pfad = steuerelement(Of TextBox)(form, "txtExpoPfad")
 

@@ -43,6 +43,13 @@ Module TestUmgebung
         Return datei
     End Function
 
+    ''' <summary>Shows the form and, after its licence check has run, hides the licence panel.</summary>
+    Friend Sub hinterDerLizenzZeigen(form As frmBestand)
+        form.Show()
+        Application.DoEvents()
+        steuerelement(Of Panel)(form, "pnlLizenz").Visible = False
+    End Sub
+
     Friend Function steuerelement(Of T As Control)(form As Form, name As String) As T
         Return DirectCast(form.Controls.Find(name, True)(0), T)
     End Function
