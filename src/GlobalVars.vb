@@ -15,6 +15,10 @@ Module GlobalVars
     ''' </summary>
     Friend applicationPath As String = My.Application.Info.DirectoryPath
     Friend crx_lib As String
+    ''' <summary>
+    ''' The report folder below crx_lib that ReportDesc lists.
+    ''' </summary>
+    Friend reportsDirName As String = "Reports"
     Friend data_lib As String
     Friend DATA_MDB As String
     Friend DATA_MDB_RTN As String

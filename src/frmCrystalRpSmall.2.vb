@@ -138,7 +138,7 @@ Partial Friend Class frmCrystalRpSmall
                 If mdsPersonen Is Nothing Then
                     aktMID = -1
                 Else
-                    mdt = mdsPersonen.get_DataTable("Person")
+                    mdt = mdsPersonen.DataTable("Person")
                     If mdt Is Nothing Then
                         aktMID = -1
                     Else

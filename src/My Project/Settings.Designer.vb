@@ -282,6 +282,114 @@ Namespace My
                 Me("SQLNetDrive") = value
             End Set
         End Property
+
+        <Global.System.Configuration.UserScopedSettingAttribute(),
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),
+         Global.System.Configuration.DefaultSettingValueAttribute("")>
+        Public Property ReportsDesc() As String
+            Get
+                Return CType(Me("ReportsDesc"), String)
+            End Get
+            Set
+                Me("ReportsDesc") = value
+            End Set
+        End Property
+
+        <Global.System.Configuration.UserScopedSettingAttribute(),
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),
+         Global.System.Configuration.DefaultSettingValueAttribute("")>
+        Public Property LetzteMandanten() As String
+            Get
+                Return CType(Me("LetzteMandanten"), String)
+            End Get
+            Set
+                Me("LetzteMandanten") = value
+            End Set
+        End Property
+
+        <Global.System.Configuration.UserScopedSettingAttribute(),
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),
+         Global.System.Configuration.DefaultSettingValueAttribute("")>
+        Public Property LetzterReportM() As String
+            Get
+                Return CType(Me("LetzterReportM"), String)
+            End Get
+            Set
+                Me("LetzterReportM") = value
+            End Set
+        End Property
+
+        <Global.System.Configuration.UserScopedSettingAttribute(),
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),
+         Global.System.Configuration.DefaultSettingValueAttribute("")>
+        Public Property LetzterReportP() As String
+            Get
+                Return CType(Me("LetzterReportP"), String)
+            End Get
+            Set
+                Me("LetzterReportP") = value
+            End Set
+        End Property
+
+        <Global.System.Configuration.UserScopedSettingAttribute(),
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),
+         Global.System.Configuration.DefaultSettingValueAttribute("")>
+        Public Property frmCrx() As String
+            Get
+                Return CType(Me("frmCrx"), String)
+            End Get
+            Set
+                Me("frmCrx") = value
+            End Set
+        End Property
+
+        <Global.System.Configuration.UserScopedSettingAttribute(),
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),
+         Global.System.Configuration.DefaultSettingValueAttribute("False")>
+        Public Property useBarwerte() As Boolean
+            Get
+                Return CType(Me("useBarwerte"), Boolean)
+            End Get
+            Set
+                Me("useBarwerte") = value
+            End Set
+        End Property
+
+        <Global.System.Configuration.UserScopedSettingAttribute(),
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),
+         Global.System.Configuration.DefaultSettingValueAttribute("")>
+        Public Property printZinsausweis() As String
+            Get
+                Return CType(Me("printZinsausweis"), String)
+            End Get
+            Set
+                Me("printZinsausweis") = value
+            End Set
+        End Property
+
+        <Global.System.Configuration.UserScopedSettingAttribute(),
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),
+         Global.System.Configuration.DefaultSettingValueAttribute("False")>
+        Public Property crxJeMandant() As Boolean
+            Get
+                Return CType(Me("crxJeMandant"), Boolean)
+            End Get
+            Set
+                Me("crxJeMandant") = value
+            End Set
+        End Property
+
+        <Global.System.Configuration.UserScopedSettingAttribute(),
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),
+         Global.System.Configuration.DefaultSettingValueAttribute("")>
+        Public Property BenennungMandant() As String
+            Get
+                Return CType(Me("BenennungMandant"), String)
+            End Get
+            Set
+                Me("BenennungMandant") = value
+            End Set
+        End Property
     End Class
 End Namespace
 
