@@ -21,10 +21,10 @@ Namespace CrystalDecisions.Shared
     End Enum
 
     Public Class NameValuePair2
-        Public Property Name As Object
+        Public Property Name As String
         Public Property Value As Object
 
-        Public Sub New(name As Object, value As Object)
+        Public Sub New(name As String, value As Object)
             Me.Name = name
             Me.Value = value
         End Sub
