@@ -106,7 +106,8 @@ Module expoAss
     Friend Function getFilename(ByVal mandant As String, ByVal liste As String, ByVal berechnungsJahr As String) As String
         If My.Settings.AufteilenMandant Then
             ' mit Aufteilung nach Mandanten
-            Return umlauteRaus(mandant) & "_" & umlauteRaus(liste.Trim.Split("|"c)(0).Trim).Replace("\", "").Replace("/", "").Replace(".frx", "") & "_" & berechnungsJahr
+            ' Characters that no file name may hold, and both slashes, become "_" in the client name.
+            Return String.Join("_", umlauteRaus(mandant).Split(IO.Path.GetInvalidFileNameChars().Concat("\/").ToArray())) & "_" & umlauteRaus(liste.Trim.Split("|"c)(0).Trim).Replace("\", "").Replace("/", "").Replace(".frx", "") & "_" & berechnungsJahr
         Else
             Return umlauteRaus(liste.Trim.Split("|"c)(0).Trim).Replace("\", "").Replace("/", "").Replace(".frx", "") & "_" & berechnungsJahr
         End If

@@ -192,8 +192,8 @@ Module General
 
     ''' <summary>
     ''' CLng rounds exact halves to even, e.g. 0.125 at 2 places gives 12.5, then 12, then 0.12. The
-    ''' added 1E-13 pushes an exact half upward, so 12.50000001 becomes 13 and the result is 0.13. A
-    ''' scaled value outside the Long range throws.
+    ''' 1E-7 added to the scaled value pushes an exact half upward, so 12.5000001 becomes 13 and the
+    ''' result is 0.13. A scaled value outside the Long range throws.
     ''' </summary>
     Friend Function runden(ByVal zahl As Single, ByVal dezimal As Integer) As Single
 
@@ -205,7 +205,7 @@ Module General
             ret = CSng(tmp / 10 ^ dezimal)
         Else
 
-            tmp = CLng((zahl + 1E-13) * 10 ^ dezimal)
+            tmp = CLng(zahl * 10 ^ dezimal + 0.0000001)
             ret = CSng(tmp / 10 ^ dezimal)
 
         End If
@@ -245,7 +245,14 @@ Module General
                                 getOS = "Windows Server 2003 " & os.ServicePack
                         End Select
                     Case 6
-                        getOS = "Windows Vista " & os.ServicePack
+                        Select Case os.Version.Minor
+                            Case 0
+                                getOS = "Windows Vista " & os.ServicePack
+                            Case 1
+                                getOS = "Windows 7 " & os.ServicePack
+                            Case Else
+                                getOS = "Windows 8 " & os.ServicePack
+                        End Select
 
                 End Select
 

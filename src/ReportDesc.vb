@@ -121,10 +121,10 @@ Module ReportDesc
             Using writer As New IO.StreamWriter("C:\HPRReportsInventar.txt", True, System.Text.Encoding.Default)
                 '    HPR502, "Gruppe IV.D - Gutachtensumme" ind, 1, Gutachten , 0, 0
                 strdir = Dir(GlobalVars.crx_lib & "\reports\*.rpt")
-                Do Until strdir Is Nothing
+                Do Until strdir = ""
                     writer.Write(strdir & ": ")
 
-                    rptDoc.Load(My.Application.Info.DirectoryPath & "\reports\" & strdir)
+                    rptDoc.Load(GlobalVars.crx_lib & "\reports\" & strdir)
                     writer.Write(vbTab)
                     If Not (rptDoc.SummaryInfo.ReportTitle Is Nothing) AndAlso rptDoc.SummaryInfo.ReportTitle.Length > 0 Then
                         repDesc = New reportsDesc
@@ -149,6 +149,7 @@ Module ReportDesc
                     End If
 
                     writer.WriteLine("")
+                    rptDoc.Close()
                     strdir = Dir()
                 Loop
                 writer.Close()
@@ -156,6 +157,7 @@ Module ReportDesc
         Catch ex As Exception
 
         End Try
+        rptDoc.Dispose()
     End Sub
 
     Friend Sub reloadReports()
@@ -252,6 +254,7 @@ Module ReportDesc
 
                             End Try
                         End If
+                        If zeilen.Length > 6 Then repDesc.subject = zeilen(6)
                         ''Reports in den Reportsdesc reinholen und hier festlegen
                         Select Case repDesc.fileName.ToUpper()
                             Case "HPR501.RPT"
@@ -410,6 +413,8 @@ Module ReportDesc
             ' The reports gathered so far stay in colReports but are not saved.
             MsgBox("Fehler in Zeile 401: " + ex.Message, MsgBoxStyle.Information, Baustein.header)
         End Try
+        rptDoc.Close()
+        rptDoc.Dispose()
         exportBaustein.globFrmBestand.StatusStripInfo.Text = ""
     End Sub
 

@@ -180,7 +180,7 @@ Module sqlServer
                 End If
             End Try
         Loop While CheckDatabase Is Nothing
-        If i = 100 Then
+        If CheckDatabase Is Nothing Then
             MsgBox("unbekannter Fehler", MsgBoxStyle.Exclamation, header)
             Return Nothing
         End If
@@ -462,16 +462,19 @@ Module sqlServer
             ' replaced. Otherwise RESTORE cannot get exclusive access.
             hpr5Conn.SetConn(connStr.Replace("Initial Catalog=" + dbName, "Initial Catalog=master"))
             sqlStr = "RESTORE DATABASE [" + dbName.Replace("]", "]]") + "]  FROM DISK = N'" + bakupfile.Replace("'", "''") + "' WITH  FILE = 1,"
-            ' FILELISTONLY gives one row per file in the backup. Whichever row ends in .mdf is the
-            ' data file and the other row is the log file, so the MOVE pairs are swapped to match.
-            If ds.Rows(0)("Physicalname").ToString.EndsWith(".mdf") Then
-                sqlStr = sqlStr & " MOVE N'" & System.IO.Path.GetFileNameWithoutExtension(ds.Rows(0)("Physicalname")) & "' TO N'" & dt.Rows(0).Item("datafile") & "',MOVE N'" & System.IO.Path.GetFileNameWithoutExtension(ds.Rows(1)("Physicalname")) & "' TO N'" & dt.Rows(0).Item("logfile") & "'"
+            ' FILELISTONLY gives one row per file in the backup. Whichever row ends in .mdf, in any
+            ' case, is the data file and the other row is the log file, so the MOVE pairs are
+            ' swapped to match. MOVE names each file by its logical name.
+            If ds.Rows(0)("Physicalname").ToString.EndsWith(".mdf", StringComparison.OrdinalIgnoreCase) Then
+                sqlStr = sqlStr & " MOVE N'" & ds.Rows(0)("LogicalName") & "' TO N'" & dt.Rows(0).Item("datafile") & "',MOVE N'" & ds.Rows(1)("LogicalName") & "' TO N'" & dt.Rows(0).Item("logfile") & "'"
             Else
-                sqlStr = sqlStr & " MOVE N'" & System.IO.Path.GetFileNameWithoutExtension(ds.Rows(1)("Physicalname")) & "' TO N'" & dt.Rows(0).Item("datafile") & "',MOVE N'" & System.IO.Path.GetFileNameWithoutExtension(ds.Rows(0)("Physicalname")) & "' TO N'" & dt.Rows(0).Item("logfile") & "'"
+                sqlStr = sqlStr & " MOVE N'" & ds.Rows(1)("LogicalName") & "' TO N'" & dt.Rows(0).Item("datafile") & "',MOVE N'" & ds.Rows(0)("LogicalName") & "' TO N'" & dt.Rows(0).Item("logfile") & "'"
             End If
             sqlStr += ", NOUNLOAD, REPLACE, STATS = 5"
             retVal = hpr5Conn.callSQL(sqlStr, True, False)
         Catch ex As Exception
+            ' The connection goes back to the database it pointed at before.
+            hpr5Conn.SetConn(connStr)
             Return ex
         End Try
         hpr5Conn.SetConn(connStr)
@@ -568,8 +571,11 @@ Module sqlServer
                 Else
                     retVal = hpr5SQLConn.callSQL("CREATE LOGIN [" + frmNewLogin.txtUser.Text.Replace("]", "]]") + "] FROM WINDOWS", True, False)
                 End If
+                ' callSQL returns a failure as its Exception; it is thrown to the Catch below.
+                If TypeOf retVal Is Exception Then Throw CType(retVal, Exception)
             End If
             retVal = hpr5SQLConn.callSQL("CREATE USER [" + frmNewLogin.txtUser.Text.Replace("]", "]]") + "] FOR LOGIN [" + frmNewLogin.txtUser.Text.Replace("]", "]]") + "] WITH DEFAULT_SCHEMA=[" + frmNewLogin.txtUser.Text.Replace("]", "]]") + "] ", True, False)
+            If TypeOf retVal Is Exception Then Throw CType(retVal, Exception)
             Return True
         Catch ex As Exception
             MsgBox("Fehler in Zeile 463: " + ex.Message, MsgBoxStyle.Information, header)

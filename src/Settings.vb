@@ -4,12 +4,15 @@ Module Settings
     Friend Property hpr5ApplicationPath() As String
         Get
             Dim subKey As String = "Software\Qualelio Information GmbH\Pensionsrückstellung V.5\Application"
-            Dim rk As RegistryKey = My.Computer.Registry.CurrentUser.OpenSubKey(subKey, True)
+            Dim rk As RegistryKey = My.Computer.Registry.CurrentUser.OpenSubKey(subKey)
+            ' Without the key (no HPR installed for this user) the path is empty.
+            If rk Is Nothing Then Return ""
             Dim path As String = CStr(rk.GetValue("hpr6ApplicPath"))
             ' The value under hpr6ApplicPath takes precedence. The hpr5ApplicPath value is read
             ' only when the first is missing or empty.
-            If path <> "" Then Return path
-            Return CStr(rk.GetValue("hpr5ApplicPath"))
+            If path = "" Then path = CStr(rk.GetValue("hpr5ApplicPath"))
+            rk.Close()
+            Return path
         End Get
         Set(ByVal value As String)
 
@@ -100,7 +103,7 @@ Module Settings
         Get
             Dim keyValue As String = getRegValue("Software\Qualelio Information GmbH\HPR5Export\Application", "Firma")
             If keyValue Is Nothing OrElse keyValue = "" Then
-                keyValue = getRegValue("Software\Qualelio Information GmbH\HPR5Export\Application", "Firma")
+                keyValue = getRegValue(".DEFAULT\Software\Qualelio Information GmbH\HPR5Export\Application", "Firma")
             End If
             Return keyValue
         End Get
@@ -152,7 +155,7 @@ Module Settings
             For i = 1 To names.Count
                 tbname = CStr(names(i))
                 ' Values are looked up by name, not by position. A name missing from params throws
-                ' before Update, so nothing from the batch is saved.
+                ' before Update, so nothing from the batch is saved, and a message says so.
                 spParam = CStr(params(tbname))
                 'Die Datenbank nur 50 Zeichen lang und leider haben wir nur eine Syspar Tabelle dafür
                 If spParam.Length > 50 Then spParam = spParam.Substring(0, 50)
@@ -175,6 +178,7 @@ Module Settings
 
             ds.Update("Syspar")
         Catch ex As Exception
+            MsgBox("Die Systemparameter können nicht gespeichert werden: " & ex.Message, MsgBoxStyle.OkOnly, Baustein.header)
         End Try
 
         ' The connection is closed only if it was closed on entry, so a caller's open connection
@@ -209,6 +213,7 @@ Module Settings
 
             ds.Update("Syspar")
         Catch ex As Exception
+            MsgBox("Der Systemparameter " & name & " kann nicht gespeichert werden: " & ex.Message, MsgBoxStyle.OkOnly, Baustein.header)
         End Try
 
         If preDBisOpen Then Exit Sub

@@ -57,7 +57,7 @@ Module TORLALIN
         ' The rate is a percentage: 2 gives a factor of 1.02, so a bwg of 1000 is added as 1020.
         ' It comes from the first RUFaktor row, or stays at PrConst.defProjektSpez when the table
         ' is empty or the query fails.
-        Dim perwVersion As Single = CSng(bufGehSt)
+        Dim perwVersion As Double = CDbl(bufGehSt)
 
 
         Dim mdsPerson As clsMultiDS
@@ -89,8 +89,8 @@ Module TORLALIN
         For Each rowPerson In mdsPerson.DataTable("person").Rows
             Try
 
-                ' Any exception for a person drops that person's remaining dates. Amounts already
-                ' added to the year rows stay.
+                ' Any exception for a person drops that person's remaining dates and is shown with
+                ' the person's id. Amounts already added to the year rows stay.
                 perDr = tabDrittwirkung.Select("persid=" & rowPerson.Item("id"))
 
                 viewErgebnis.RowFilter = "persid=" & rowPerson.Item("id")
@@ -153,41 +153,41 @@ Module TORLALIN
                                             ' The "0" prefix turns DBNull or an empty cell into 0.
                                             ' For an unsigned number it leaves the value
                                             ' unchanged, so "0" & "12.5" still reads 12.5.
-                                            rowErg("aktive") = CSng("0" & rowErg("aktive")) + CSng("0" & rowPerstw.Item("bwg")) * (1 + perwVersion / 100)
+                                            rowErg("aktive") = CDbl("0" & rowErg("aktive")) + CDbl("0" & rowPerstw.Item("bwg")) * (1 + perwVersion / 100)
                                         End If
                                     Else
-                                        rowErg("aktive") = CSng("0" & rowErg("aktive")) + CSng("0" & rowPerstw.Item("twg")) * (1 + perwVersion / 100)
+                                        rowErg("aktive") = CDbl("0" & rowErg("aktive")) + CDbl("0" & rowPerstw.Item("twg")) * (1 + perwVersion / 100)
                                     End If
                                     rowErg("anzaktive") = CSng("0" & rowErg("anzaktive")) + 1
                                 Else
-                                    rowErg("rentner") = CSng("0" & rowErg("rentner")) + CSng("0" & rowPerstw.Item("bwg")) * (1 + perwVersion / 100)
+                                    rowErg("rentner") = CDbl("0" & rowErg("rentner")) + CDbl("0" & rowPerstw.Item("bwg")) * (1 + perwVersion / 100)
                                     rowErg("anzrentner") = CSng("0" & rowErg("anzrentner")) + 1
                                 End If
                             Case "ehem. Aktive(r)"
                                 If rowPerstw.Item("stichtag") < buf_eintrittsdatum Then
-                                    rowErg("unverfallbar") = CSng("0" & rowErg("unverfallbar")) + CSng("0" & rowPerstw.Item("bwg")) * (1 + perwVersion / 100)
+                                    rowErg("unverfallbar") = CDbl("0" & rowErg("unverfallbar")) + CDbl("0" & rowPerstw.Item("bwg")) * (1 + perwVersion / 100)
                                     rowErg("anzunverfallbar") = CSng("0" & rowErg("anzunverfallbar")) + 1
                                 Else
-                                    rowErg("rentner") = CSng("0" & rowErg("rentner")) + CSng("0" & rowPerstw.Item("bwg")) * (1 + perwVersion / 100)
+                                    rowErg("rentner") = CDbl("0" & rowErg("rentner")) + CDbl("0" & rowPerstw.Item("bwg")) * (1 + perwVersion / 100)
                                     rowErg("anzrentner") = CSng("0" & rowErg("anzrentner")) + 1
                                 End If
                             Case "Rentner(in)", "Versorgungsempfänger"
-                                rowErg("rentner") = CSng("0" & rowErg("rentner")) + CSng("0" & rowPerstw.Item("bwg")) * (1 + perwVersion / 100)
+                                rowErg("rentner") = CDbl("0" & rowErg("rentner")) + CDbl("0" & rowPerstw.Item("bwg")) * (1 + perwVersion / 100)
                                 rowErg("anzrentner") = CSng("0" & rowErg("anzrentner")) + 1
                             Case "Witwe(r)"
-                                rowErg("witwen") = CSng("0" & rowErg("witwen")) + CSng("0" & rowPerstw.Item("bwg")) * (1 + perwVersion / 100)
+                                rowErg("witwen") = CDbl("0" & rowErg("witwen")) + CDbl("0" & rowPerstw.Item("bwg")) * (1 + perwVersion / 100)
                                 rowErg("anzwitwen") = CSng("0" & rowErg("anzwitwen")) + 1
                             Case "Invalide"
-                                rowErg("rentner") = CSng("0" & rowErg("rentner")) + CSng("0" & rowPerstw.Item("bwg")) * (1 + perwVersion / 100)
+                                rowErg("rentner") = CDbl("0" & rowErg("rentner")) + CDbl("0" & rowPerstw.Item("bwg")) * (1 + perwVersion / 100)
                                 rowErg("anzrentner") = CSng("0" & rowErg("anzrentner")) + 1
                             Case "Waise", "Waise (lebensl. Zahlung)"
-                                rowErg("rentner") = CSng("0" & rowErg("rentner")) + CSng("0" & rowPerstw.Item("bwg")) * (1 + perwVersion / 100)
+                                rowErg("rentner") = CDbl("0" & rowErg("rentner")) + CDbl("0" & rowPerstw.Item("bwg")) * (1 + perwVersion / 100)
                                 rowErg("anzrentner") = CSng("0" & rowErg("anzrentner")) + 1
                         End Select
                     End If
                 Next
             Catch ex As Exception
-
+                MsgBox("Fehler bei Person " & rowPerson.Item("id") & ": " & ex.Message, MsgBoxStyle.Information, Baustein.header)
             End Try
 
         Next

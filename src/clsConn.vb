@@ -275,7 +275,8 @@ Imports SyraVan.HPRWFEncrypt
             End With
             Return CType(pID.Value, Long)
         Catch ex As Exception
-            Return 0
+            ' -1 marks the failure, as in clsMultiDS.GetNextSeq; 0 could be taken as a key.
+            Return -1
         Finally
             If leaveConnOpen = False Then
                 If cmd.Connection.State = ConnectionState.Open Then

@@ -27,7 +27,7 @@ Public Class clsLogin
     Public Sub New(ByVal sUser As String, ByVal sPwd As String, ByVal sSvr As String, ByVal sDB As String, prov As providerFactory.AdoNetProvider, Optional ByVal privauthmode As String = "", Optional encrypted As Boolean = False, Optional trustServerCertificate As Boolean = False)
         Dim sbConn As New System.Text.StringBuilder
         privConn = New clsConn
-        If PrConst.is64Bit Then
+        If PrConst.is64Bit AndAlso prov = providerFactory.AdoNetProvider.JET Then
             With sbConn
                 .Append("Provider=Microsoft.Ace.Oledb.12.0;Data Source=")
                 .Append(sDB)
@@ -40,7 +40,7 @@ Public Class clsLogin
                 Case providerFactory.AdoNetProvider.JET
                     If sDB.ToUpper.EndsWith("ACCDB") Then
                         With sbConn
-                            .Append("Provider=Microsoft.Jet.Oledb.4.0;Data Source=")
+                            .Append("Provider=Microsoft.Ace.Oledb.12.0;Data Source=")
                             .Append(sDB)
                             .Append(";Jet OLEDB:Engine Type=5")
                             .Append(";Jet OLEDB:Database Password=")

@@ -72,13 +72,14 @@ Imports SyraVan.providerFactory
         Try
             If privDtSch Is Nothing Then privDtSch = New DataSet().Tables
             If privDtSch.Contains(nTable) = False Then
-                Dim myRdr As IDataReader = CType(privCm(nTable), IDbCommand).ExecuteReader
-                Dim dt As DataTable = myRdr.GetSchemaTable
-                dt.PrimaryKey = {dt.Columns("ColumnName")}
-                dt.TableName = nTable
-                myRdr.Close()
-                privDtSch.Add(dt)
-                Return dt
+                Using myRdr As IDataReader = CType(privCm(nTable), IDbCommand).ExecuteReader
+                    Dim dt As DataTable = myRdr.GetSchemaTable
+                    dt.PrimaryKey = {dt.Columns("ColumnName")}
+                    dt.TableName = nTable
+                    myRdr.Close()
+                    privDtSch.Add(dt)
+                    Return dt
+                End Using
             Else
                 Return privDtSch(nTable)
             End If
@@ -108,8 +109,10 @@ Imports SyraVan.providerFactory
     End Property
 
     Friend Sub Update(ByVal dsTable As String)
+        ' A connection opened here is closed again; one the caller opened stays open.
+        Dim wasClosed As Boolean = privConn.isClosed
         Try
-            If privConn.isClosed Then privConn.OpenConn()
+            If wasClosed Then privConn.OpenConn()
             If TypeOf privCb(dsTable) Is OleDbCommandBuilder OrElse
                 TypeOf privCb(dsTable) Is SqlCommandBuilder Then
                 privCb(dsTable).RefreshSchema()
@@ -117,6 +120,8 @@ Imports SyraVan.providerFactory
             CType(privDa(dsTable), DbDataAdapter).Update(privDs.Tables(dsTable))
         Catch ex As Exception
             Throw
+        Finally
+            If wasClosed AndAlso Not privConn.isClosed Then privConn.CloseConn()
         End Try
     End Sub
 
@@ -156,7 +161,7 @@ Imports SyraVan.providerFactory
                 "Optimistic Concurrency Verletzung: Satz wurde inzwischen geändert!"
             args.Status = UpdateStatus.SkipCurrentRow
         End If
-        Dim cmd As New OleDbCommand("SELECT @@IDENTITY", sender.privConn.Conn)
+        Dim cmd As New OleDbCommand("SELECT @@IDENTITY", CType(args.Command.Connection, OleDbConnection))
         If args.StatementType = StatementType.Insert Then
             Dim newID As Integer = CInt(cmd.ExecuteScalar())
             args.Row("Kategorie-Nr") = newID
@@ -248,17 +253,28 @@ L0:     Return False
         sB.Remove(sB.Length() - 1, 1)
         sB.Append(")")
         sB.Append(" VALUES ")
+        Dim kopf As String = sB.ToString
+        Dim anzZeilen As Integer = 0
         For Each dr As DataRow In dt.Rows
             If anz > -1 Then
                 If CDate(dr("stichtag")).Year < Baustein.rgBerechnungsStichTag.Year Then Continue For
                 If CDate(dr("stichtag")).Year > Baustein.rgBerechnungsStichTag.Year + anz Then Continue For
             End If
+            ' SQL Server takes at most 1000 rows in one VALUES list, so each 1000 rows are sent.
+            If anzZeilen = 1000 Then
+                sB.Remove(sB.Length() - 1, 1)
+                Me.privConn.CallSQL("SET DATEFORMAT 'dmy' ", True, True)
+                Me.privConn.CallSQL(sB.ToString + ";", True, True)
+                sB.Clear().Append(kopf)
+                anzZeilen = 0
+            End If
+            anzZeilen += 1
             sB.Append("(")
             For Each dc As DataColumn In dt.Columns
                 Dim myDC As DataColumn = CType(dc, DataColumn)
                 If myDC.Caption.ToUpper <> "ID" Then
                     Select Case myDC.DataType.Name
-                        Case "Int64", "Int32", "Single", "Double", "Int16"
+                        Case "Int64", "Int32", "Single", "Double", "Int16", "Decimal"
                             If dr(myDC.Caption) Is DBNull.Value Then
                                 sB.Append("0,")
                             Else
@@ -290,6 +306,8 @@ L0:     Return False
             Next
             sB.Remove(sB.Length() - 1, 1).Append("),")
         Next
+        ' Every row filtered out by year: there is nothing to insert.
+        If anzZeilen = 0 Then Exit Sub
         sB.Remove(sB.Length() - 1, 1)
         Me.privConn.CallSQL("SET DATEFORMAT 'dmy' ", True, True)
         Me.privConn.CallSQL(sB.ToString + ";", True, leaveOpen)
@@ -307,17 +325,28 @@ L0:     Return False
         sB.Remove(sB.Length() - 1, 1)
         sB.Append(")")
         sB.Append(" VALUES ")
+        Dim kopf As String = sB.ToString
+        Dim anzZeilen As Integer = 0
         For Each dr As DataRow In dt.Rows
             If anz > -1 Then
                 If CDate(dr("stichtag")).Year < rgBerechnungsStichTag.Year Then Continue For
                 If CDate(dr("stichtag")).Year > rgBerechnungsStichTag.Year + anz Then Continue For
             End If
+            ' SQL Server takes at most 1000 rows in one VALUES list, so each 1000 rows are sent.
+            If anzZeilen = 1000 Then
+                sB.Remove(sB.Length() - 1, 1)
+                Me.privConn.CallSQL("SET DATEFORMAT 'dmy' ", True, True)
+                Me.privConn.CallSQL(sB.ToString + ";", True, True)
+                sB.Clear().Append(kopf)
+                anzZeilen = 0
+            End If
+            anzZeilen += 1
             sB.Append("(")
             For Each dc As DataColumn In dt.Columns
                 Dim myDC As DataColumn = CType(dc, DataColumn)
                 If myDC.Caption.ToUpper <> "ID" Then
                     Select Case myDC.DataType.Name
-                        Case "Int64", "Int32", "Single", "Double", "Int16"
+                        Case "Int64", "Int32", "Single", "Double", "Int16", "Decimal"
                             If dr(myDC.Caption) Is DBNull.Value Then
                                 sB.Append("0,")
                             Else
@@ -349,6 +378,8 @@ L0:     Return False
             Next
             sB.Remove(sB.Length() - 1, 1).Append("),")
         Next
+        ' Every row filtered out by year: there is nothing to insert.
+        If anzZeilen = 0 Then Exit Sub
         sB.Remove(sB.Length() - 1, 1)
         Me.privConn.CallSQL("SET DATEFORMAT 'dmy' ", True, True)
         Me.privConn.CallSQL(sB.ToString + ";", True, leaveOpen)

@@ -17,7 +17,8 @@ Module codedecode
         Dim d As DateTime = Now
         Dim x As Long = CLng(val)
         Dim timecheck As Long = d.Hour * 60 * 60 + d.Minute * 60 + d.Second
-        If timecheck < x Or (timecheck - x > (60 * dauer)) Then
+        ' Seconds since the token was made, counted on across midnight.
+        If (timecheck - x + 86400) Mod 86400 > (60 * dauer) Then
             Return ""
         Else
             Return Decrypt(Mid(inpstr, 13))

@@ -615,10 +615,10 @@ Partial Class dsTORLALIN
          Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")> _
         Public Overloads Function AddHochrechnungRow( _
                     ByVal id As Long, _
-                    ByVal aktive As Single, _
-                    ByVal rentner As Single, _
-                    ByVal witwen As Single, _
-                    ByVal unverfallbar As Single, _
+                    ByVal aktive As Double, _
+                    ByVal rentner As Double, _
+                    ByVal witwen As Double, _
+                    ByVal unverfallbar As Double, _
                     ByVal anzAktive As String, _
                     ByVal anzRentner As String, _
                     ByVal anzWitwen As String, _
@@ -626,13 +626,13 @@ Partial Class dsTORLALIN
                     ByVal jahr As Integer, _
                     ByVal mid As Long, _
                     ByVal anzIR As String, _
-                    ByVal IR As Single, _
+                    ByVal IR As Double, _
                     ByVal anzWa As String, _
-                    ByVal wa As Single, _
+                    ByVal wa As Double, _
                     ByVal _2005G As Short, _
                     ByVal _1998 As Short, _
                     ByVal anzRentnerNeu As String, _
-                    ByVal rentnerNeu As Single, _
+                    ByVal rentnerNeu As Double, _
                     ByVal _2018G As Short) As HochrechnungRow
             Dim rowHochrechnungRow As HochrechnungRow = CType(Me.NewRow, HochrechnungRow)
             Dim columnValuesArray() As Object = New Object() { _
@@ -705,13 +705,13 @@ Partial Class dsTORLALIN
         Private Sub InitClass()
             Me.columnid = New Global.System.Data.DataColumn("id", GetType(Long), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.columnid)
-            Me.columnaktive = New Global.System.Data.DataColumn("aktive", GetType(Single), Nothing, Global.System.Data.MappingType.Element)
+            Me.columnaktive = New Global.System.Data.DataColumn("aktive", GetType(Double), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.columnaktive)
-            Me.columnrentner = New Global.System.Data.DataColumn("rentner", GetType(Single), Nothing, Global.System.Data.MappingType.Element)
+            Me.columnrentner = New Global.System.Data.DataColumn("rentner", GetType(Double), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.columnrentner)
-            Me.columnwitwen = New Global.System.Data.DataColumn("witwen", GetType(Single), Nothing, Global.System.Data.MappingType.Element)
+            Me.columnwitwen = New Global.System.Data.DataColumn("witwen", GetType(Double), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.columnwitwen)
-            Me.columnunverfallbar = New Global.System.Data.DataColumn("unverfallbar", GetType(Single), Nothing, Global.System.Data.MappingType.Element)
+            Me.columnunverfallbar = New Global.System.Data.DataColumn("unverfallbar", GetType(Double), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.columnunverfallbar)
             Me.columnanzAktive = New Global.System.Data.DataColumn("anzAktive", GetType(String), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.columnanzAktive)
@@ -727,11 +727,11 @@ Partial Class dsTORLALIN
             MyBase.Columns.Add(Me.columnmid)
             Me.columnanzIR = New Global.System.Data.DataColumn("anzIR", GetType(String), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.columnanzIR)
-            Me.columnIR = New Global.System.Data.DataColumn("IR", GetType(Single), Nothing, Global.System.Data.MappingType.Element)
+            Me.columnIR = New Global.System.Data.DataColumn("IR", GetType(Double), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.columnIR)
             Me.columnanzWa = New Global.System.Data.DataColumn("anzWa", GetType(String), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.columnanzWa)
-            Me.columnwa = New Global.System.Data.DataColumn("wa", GetType(Single), Nothing, Global.System.Data.MappingType.Element)
+            Me.columnwa = New Global.System.Data.DataColumn("wa", GetType(Double), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.columnwa)
             Me.column2005G = New Global.System.Data.DataColumn("2005G", GetType(Short), Nothing, Global.System.Data.MappingType.Element)
             Me.column2005G.ExtendedProperties.Add("Generator_ColumnVarNameInTable", "column2005G")
@@ -743,7 +743,7 @@ Partial Class dsTORLALIN
             MyBase.Columns.Add(Me.column1998)
             Me.columnanzRentnerNeu = New Global.System.Data.DataColumn("anzRentnerNeu", GetType(String), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.columnanzRentnerNeu)
-            Me.columnrentnerNeu = New Global.System.Data.DataColumn("rentnerNeu", GetType(Single), Nothing, Global.System.Data.MappingType.Element)
+            Me.columnrentnerNeu = New Global.System.Data.DataColumn("rentnerNeu", GetType(Double), Nothing, Global.System.Data.MappingType.Element)
             MyBase.Columns.Add(Me.columnrentnerNeu)
             Me.column2018G = New Global.System.Data.DataColumn("2018G", GetType(Short), Nothing, Global.System.Data.MappingType.Element)
             Me.column2018G.ExtendedProperties.Add("Generator_ColumnVarNameInTable", "column2018G")
@@ -1559,60 +1559,60 @@ Partial Class dsTORLALIN
 
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(), _
          Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")> _
-        Public Property aktive() As Single
+        Public Property aktive() As Double
             Get
                 Try
-                    Return CType(Me(Me.tableHochrechnung.aktiveColumn), Single)
+                    Return CType(Me(Me.tableHochrechnung.aktiveColumn), Double)
                 Catch e As Global.System.InvalidCastException
                     Throw New Global.System.Data.StrongTypingException("Der Wert für Spalte aktive in Tabelle Hochrechnung ist DBNull.", e)
                 End Try
             End Get
-            Set(ByVal value As Single)
+            Set(ByVal value As Double)
                 Me(Me.tableHochrechnung.aktiveColumn) = value
             End Set
         End Property
 
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(), _
          Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")> _
-        Public Property rentner() As Single
+        Public Property rentner() As Double
             Get
                 Try
-                    Return CType(Me(Me.tableHochrechnung.rentnerColumn), Single)
+                    Return CType(Me(Me.tableHochrechnung.rentnerColumn), Double)
                 Catch e As Global.System.InvalidCastException
                     Throw New Global.System.Data.StrongTypingException("Der Wert für Spalte rentner in Tabelle Hochrechnung ist DBNull.", e)
                 End Try
             End Get
-            Set(ByVal value As Single)
+            Set(ByVal value As Double)
                 Me(Me.tableHochrechnung.rentnerColumn) = value
             End Set
         End Property
 
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(), _
          Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")> _
-        Public Property witwen() As Single
+        Public Property witwen() As Double
             Get
                 Try
-                    Return CType(Me(Me.tableHochrechnung.witwenColumn), Single)
+                    Return CType(Me(Me.tableHochrechnung.witwenColumn), Double)
                 Catch e As Global.System.InvalidCastException
                     Throw New Global.System.Data.StrongTypingException("Der Wert für Spalte witwen in Tabelle Hochrechnung ist DBNull.", e)
                 End Try
             End Get
-            Set(ByVal value As Single)
+            Set(ByVal value As Double)
                 Me(Me.tableHochrechnung.witwenColumn) = value
             End Set
         End Property
 
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(), _
          Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")> _
-        Public Property unverfallbar() As Single
+        Public Property unverfallbar() As Double
             Get
                 Try
-                    Return CType(Me(Me.tableHochrechnung.unverfallbarColumn), Single)
+                    Return CType(Me(Me.tableHochrechnung.unverfallbarColumn), Double)
                 Catch e As Global.System.InvalidCastException
                     Throw New Global.System.Data.StrongTypingException("Der Wert für Spalte unverfallbar in Tabelle Hochrechnung ist DBNull.", e)
                 End Try
             End Get
-            Set(ByVal value As Single)
+            Set(ByVal value As Double)
                 Me(Me.tableHochrechnung.unverfallbarColumn) = value
             End Set
         End Property
@@ -1724,15 +1724,15 @@ Partial Class dsTORLALIN
 
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(), _
          Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")> _
-        Public Property IR() As Single
+        Public Property IR() As Double
             Get
                 Try
-                    Return CType(Me(Me.tableHochrechnung.IRColumn), Single)
+                    Return CType(Me(Me.tableHochrechnung.IRColumn), Double)
                 Catch e As Global.System.InvalidCastException
                     Throw New Global.System.Data.StrongTypingException("Der Wert für Spalte IR in Tabelle Hochrechnung ist DBNull.", e)
                 End Try
             End Get
-            Set(ByVal value As Single)
+            Set(ByVal value As Double)
                 Me(Me.tableHochrechnung.IRColumn) = value
             End Set
         End Property
@@ -1754,15 +1754,15 @@ Partial Class dsTORLALIN
 
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(), _
          Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")> _
-        Public Property wa() As Single
+        Public Property wa() As Double
             Get
                 Try
-                    Return CType(Me(Me.tableHochrechnung.waColumn), Single)
+                    Return CType(Me(Me.tableHochrechnung.waColumn), Double)
                 Catch e As Global.System.InvalidCastException
                     Throw New Global.System.Data.StrongTypingException("Der Wert für Spalte wa in Tabelle Hochrechnung ist DBNull.", e)
                 End Try
             End Get
-            Set(ByVal value As Single)
+            Set(ByVal value As Double)
                 Me(Me.tableHochrechnung.waColumn) = value
             End Set
         End Property
@@ -1814,15 +1814,15 @@ Partial Class dsTORLALIN
 
         <Global.System.Diagnostics.DebuggerNonUserCodeAttribute(), _
          Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Data.Design.TypedDataSetGenerator", "4.0.0.0")> _
-        Public Property rentnerNeu() As Single
+        Public Property rentnerNeu() As Double
             Get
                 Try
-                    Return CType(Me(Me.tableHochrechnung.rentnerNeuColumn), Single)
+                    Return CType(Me(Me.tableHochrechnung.rentnerNeuColumn), Double)
                 Catch e As Global.System.InvalidCastException
                     Throw New Global.System.Data.StrongTypingException("Der Wert für Spalte rentnerNeu in Tabelle Hochrechnung ist DBNull.", e)
                 End Try
             End Get
-            Set(ByVal value As Single)
+            Set(ByVal value As Double)
                 Me(Me.tableHochrechnung.rentnerNeuColumn) = value
             End Set
         End Property

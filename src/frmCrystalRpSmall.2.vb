@@ -161,8 +161,8 @@ Partial Friend Class frmCrystalRpSmall
                     End If
                 Next
             Next
-            ' A report that uses Vektoren also gets PersVek loaded.
-            If col.Contains("Vektoren") Then col.Add("PersVek", "PersVek")
+            ' A report that uses Vektoren also gets PersVek loaded, unless it uses PersVek itself.
+            If col.Contains("Vektoren") AndAlso Not col.Contains("PersVek") Then col.Add("PersVek", "PersVek")
             ' PersSort "N" sorts persons by PersNr. Any other value, including the default "A",
             ' sorts by Name.
             Select Case Settings.getSysPar("PersSort", "A")

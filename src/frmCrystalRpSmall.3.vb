@@ -82,7 +82,8 @@ Partial Friend Class frmCrystalRpSmall
             End Try
 
             Try
-                chkBeihilfe.Checked = My.Settings.crxBeihilfe
+                ' The hidden checkbox stays unchecked when Beihilfe is not enabled.
+                chkBeihilfe.Checked = My.Settings.crxBeihilfe AndAlso glob_beih
 
                 chkDruckDatum.Checked = My.Settings.crxDruckdatum
 
@@ -312,7 +313,7 @@ Partial Friend Class frmCrystalRpSmall
                     ' and the putReportParams call after the Try block.
                     Case "hpr505.rpt"
                         mdsReport = fillMDS(actMandant, rpt, kategorie, mdsAktuellePerson, False)
-                        If mdsReport Is Nothing Then Return Nothing
+                        If mdsReport Is Nothing Then rpt.Close() : Return Nothing
                         rpt.SetDataSource(mdsReport.DataSet)
 
                         setMDStoSubreport(rpt, mdsReport.DataSet)
@@ -320,6 +321,7 @@ Partial Friend Class frmCrystalRpSmall
                     ' Returning Nothing makes showReport exit before it touches the viewer, so
                     ' nothing is displayed for these files.
                     Case "hpr5k03.rpt", "hpr5k02.rpt"
+                        rpt.Close()
                         Return Nothing
                     Case Else
                         Select Case cmbKategorie.Text
@@ -343,7 +345,7 @@ Partial Friend Class frmCrystalRpSmall
                                 Else
                                     If sqlServerWithDataset Then
                                         mdsReport = fillMDS(actMandant, rpt, kategorie, mdsAktuellePerson, isDSPrintServer)
-                                        If mdsReport Is Nothing Then Return Nothing
+                                        If mdsReport Is Nothing Then rpt.Close() : Return Nothing
                                         rpt.SetDataSource(mdsReport.DataSet)
                                         ' Each table receives the data set as well as the report
                                         ' itself.
@@ -374,7 +376,7 @@ Partial Friend Class frmCrystalRpSmall
                                 If Not GlobalVars.hpr5Conn.server = serverTyp.ACCESS Then
                                     If sqlServerWithDataset Then
                                         mdsReport = fillMDS(actMandant, rpt, kategorie, mdsAktuellePerson, isDSPrintServer)
-                                        If mdsReport Is Nothing Then Return Nothing
+                                        If mdsReport Is Nothing Then rpt.Close() : Return Nothing
                                         rpt.SetDataSource(mdsReport.DataSet)
 
                                         setMDStoSubreport(rpt, mdsReport.DataSet)
@@ -409,6 +411,7 @@ Partial Friend Class frmCrystalRpSmall
 
         Catch ex As Exception
             MsgBox("Fehler beim Öffnen des Reports: " & ex.Message)
+            rpt.Close()
             Return Nothing
         End Try
 
@@ -455,8 +458,9 @@ Partial Friend Class frmCrystalRpSmall
 
         End Try
 
-        ' If the parameters cannot be set, no report is returned and nothing is shown.
-        If Not putReportParams(rpt, shortReportFile, strErg, reportTitle) Then Return Nothing
+        ' If the parameters cannot be set, the report is closed, none is returned and nothing is
+        ' shown.
+        If Not putReportParams(rpt, shortReportFile, strErg, reportTitle) Then rpt.Close() : Return Nothing
         Return rpt
 
     End Function
@@ -483,22 +487,22 @@ Partial Friend Class frmCrystalRpSmall
     Private Sub btnVorschau_Click(sender As Object, e As EventArgs) Handles cmdVorschau.Click
         Try
             ' The button is disabled to block a second run while the preview loads. Errors are
-            ' swallowed, so the button is always re-enabled at the end.
+            ' shown and caught, so the button is always re-enabled at the end.
             cmdVorschau.Enabled = False
             If cmbKategorie.CanFocus Then
                 Try
                     kategorie = cmbKategorie.Text
                     listenDruck(kategorie, mdsPersonen, My.Settings.LetzteMandanten)
                     If option_eakte AndAlso rptViewer.ReportSource IsNot Nothing AndAlso cmbKategorie.Text <> "Bestand" Then
-                        ' This path checks the client count and leaves out the permission.
+                        ' Archiving needs exactly one client and the save permission.
                         ' Category "Bestand" never enables archiving.
-                        cmdArchive.Enabled = My.Settings.LetzteMandanten.Split(";").Length = 1
+                        cmdArchive.Enabled = My.Settings.LetzteMandanten.Split(";").Length = 1 AndAlso berechtigungEakteSpeichern
                     Else
                         cmdArchive.Enabled = False
                     End If
 
                 Catch ex As Exception
-
+                    MsgBox("Fehler beim Anzeigen des Berichtes: " & ex.Message)
                 End Try
 
             End If

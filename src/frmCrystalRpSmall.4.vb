@@ -278,7 +278,8 @@ Partial Friend Class frmCrystalRpSmall
 
     ''' <summary>
     ''' Loads the recently used clients into mdsReport. Only entries that parse as Long reach the IN
-    ''' list, written back as plain digits. For example, " 12, x,7" becomes "12,7".
+    ''' list, written back as plain digits. For example, " 12; x;7" becomes "12,7", and a list
+    ''' without numbers becomes -1, which matches no client.
     ''' </summary>
     Private Sub fetchMandant()
 
@@ -286,12 +287,13 @@ Partial Friend Class frmCrystalRpSmall
             Dim mdIDs As String = My.Settings.LetzteMandanten
             Dim idList As New List(Of String)
             If mdIDs IsNot Nothing Then
-                For Each idPart As String In mdIDs.Split(","c)
+                For Each idPart As String In mdIDs.Split(";"c)
                     Dim idValue As Long
                     If Long.TryParse(idPart.Trim, idValue) Then idList.Add(idValue.ToString)
                 Next
             End If
             mdIDs = String.Join(",", idList)
+            If mdIDs = "" Then mdIDs = "-1"
             mdsReport = New clsMultiDS("Select id,MandantName,mitglied,Orgeinheit from Mandant where id in (" & mdIDs & ") order by Mitglied,MandantName", "Mandant", GlobalVars.hpr5Conn, False, Nothing, False)
         Catch ex As Exception
             MsgBox("Fehler in Zeile 1363: " & ex.Message, MsgBoxStyle.Information, Baustein.header)

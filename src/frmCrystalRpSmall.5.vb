@@ -86,8 +86,8 @@ Partial Friend Class frmCrystalRpSmall
 
 
             For Each DRTW In mds.DataTable("person").Rows
-                ' An error on one person drops the rest of that person's rows, and the loop goes
-                ' on with the next person.
+                ' An error on one person is shown and drops the rest of that person's rows, and
+                ' the loop goes on with the next person.
                 Try
 
                     Dim DRS As DataRow()
@@ -166,18 +166,18 @@ Partial Friend Class frmCrystalRpSmall
                                             ' before the first addition. For example, null gives
                                             ' "0", which is 0, and 12.5 gives "012.5", which is
                                             ' 12.5.
-                                            dr("aktive") = CSng("0" & dr("aktive")) + DRPERSDYN("bwg")
+                                            dr("aktive") = CDbl("0" & dr("aktive")) + DRPERSDYN("bwg")
                                         Else
                                             If "0" & DRPERSDYN("twg") = 0 Then
                                                 Continue For
                                             End If
-                                            dr("aktive") = CSng("0" & dr("aktive")) + DRPERSDYN("twg")
+                                            dr("aktive") = CDbl("0" & dr("aktive")) + DRPERSDYN("twg")
                                         End If
                                         dr("anzaktive") = CSng("0" & dr("anzaktive")) + 1
                                     Else
                                         ' Actives past their retirement entry date are counted as
                                         ' new pensioners, using bwg.
-                                        dr("rentnerNeu") = CSng("0" & dr("rentnerNEu")) + DRPERSDYN("bwg")
+                                        dr("rentnerNeu") = CDbl("0" & dr("rentnerNEu")) + DRPERSDYN("bwg")
                                         dr("anzrentnerNEu") = CSng("0" & dr("anzrentnerNEu")) + 1
                                     End If
 
@@ -185,21 +185,21 @@ Partial Friend Class frmCrystalRpSmall
                                     ' Former employees before retirement count as vested
                                     ' entitlements, and afterwards as new pensioners.
                                     If DRPERSDYN("Stichtag") < rteintt Then
-                                        dr("unverfallbar") = CSng("0" & dr("unverfallbar")) + DRPERSDYN("bwg")
+                                        dr("unverfallbar") = CDbl("0" & dr("unverfallbar")) + DRPERSDYN("bwg")
                                         dr("anzunverfallbar") = CSng("0" & dr("anzunverfallbar")) + 1
                                     Else
-                                        dr("rentnerNEu") = CSng("0" & dr("rentnerNEu")) + DRPERSDYN("bwg")
+                                        dr("rentnerNEu") = CDbl("0" & dr("rentnerNEu")) + DRPERSDYN("bwg")
                                         dr("anzrentnerNEu") = CSng("0" & dr("anzrentnerNEu")) + 1
                                     End If
 
 
                                 Case "Rentner(in)", "Versorgungsempfänger"
-                                    dr("rentner") = CSng("0" & dr("rentner")) + DRPERSDYN("bwg")
+                                    dr("rentner") = CDbl("0" & dr("rentner")) + DRPERSDYN("bwg")
                                     dr("anzrentner") = CSng("0" & dr("anzrentner")) + 1
 
 
                                 Case "Witwe(r)"
-                                    dr("witwen") = CSng("0" & dr("witwen")) + DRPERSDYN("bwg")
+                                    dr("witwen") = CDbl("0" & dr("witwen")) + DRPERSDYN("bwg")
                                     dr("anzwitwen") = CSng("0" & dr("anzwitwen")) + 1
                                 Case "Invalide"
 
@@ -212,27 +212,27 @@ Partial Friend Class frmCrystalRpSmall
                                         If DVPersdyn.Count = 1 Then
                                             If DVPersdyn.Item(0)("arjn") Then
                                                 If DRPERSDYN("Stichtag") < rteintt Then
-                                                    dr("IR") = CSng("0" & dr("IR")) + DRPERSDYN("bwg")
+                                                    dr("IR") = CDbl("0" & dr("IR")) + DRPERSDYN("bwg")
                                                     dr("anzIR") = CSng("0" & dr("anzIR")) + 1
                                                 Else
-                                                    dr("rentner") = CSng("0" & dr("rentner")) + DRPERSDYN("bwg")
+                                                    dr("rentner") = CDbl("0" & dr("rentner")) + DRPERSDYN("bwg")
                                                     dr("anzrentner") = CSng("0" & dr("anzrentner")) + 1
                                                 End If
                                             Else
-                                                dr("IR") = CSng("0" & dr("IR")) + DRPERSDYN("bwg")
+                                                dr("IR") = CDbl("0" & dr("IR")) + DRPERSDYN("bwg")
                                                 dr("anzIR") = CSng("0" & dr("anzIR")) + 1
                                             End If
                                         Else
-                                            dr("IR") = CSng("0" & dr("IR")) + DRPERSDYN("bwg")
+                                            dr("IR") = CDbl("0" & dr("IR")) + DRPERSDYN("bwg")
                                             dr("anzIR") = CSng("0" & dr("anzIR")) + 1
                                         End If
                                     Else
-                                        dr("IR") = CSng("0" & dr("IR")) + DRPERSDYN("bwg")
+                                        dr("IR") = CDbl("0" & dr("IR")) + DRPERSDYN("bwg")
                                         dr("anzIR") = CSng("0" & dr("anzIR")) + 1
                                     End If
 
                                 Case "Waise", "Waise (lebensl. Zahlung)"
-                                    dr("WA") = CSng("0" & dr("WA")) + DRPERSDYN("bwg")
+                                    dr("WA") = CDbl("0" & dr("WA")) + DRPERSDYN("bwg")
                                     dr("anzwa") = CSng("0" & dr("anzwa")) + 1
                             End Select
                         End If
@@ -240,6 +240,7 @@ Partial Friend Class frmCrystalRpSmall
 
                     Next
                 Catch ex As Exception
+                    MsgBox("Fehler bei Person " & DRTW("id") & ": " & ex.Message, MsgBoxStyle.Information, Baustein.header)
                 End Try
             Next
 

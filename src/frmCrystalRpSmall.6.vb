@@ -55,8 +55,8 @@ Partial Class frmCrystalRpSmall
             dvPerserg = multiDS.DataTable("perserg").DefaultView
 
             For Each rowPerson In multiDS.DataTable("person").Rows
-                ' An error for one person drops that person's remaining value rows and the loop
-                ' goes on with the next person. Sums already added for that person stay in the
+                ' An error for one person is shown, drops that person's remaining value rows and
+                ' the loop goes on with the next person. Sums already added for that person stay in the
                 ' table.
                 Try
                     arrPerstw = tblPerstw.Select("persid=" & rowPerson("id"))
@@ -78,7 +78,7 @@ Partial Class frmCrystalRpSmall
                         ' strictly before that date plus anzZeilen years. With a result date of
                         ' 31.12.2020 and anzZeilen = 5, dates from 01.01.2021 up to 30.12.2025
                         ' pass, so at most five year rows follow.
-                        If rowTw("stichtag") > stichtag AndAlso rowTw("stichtag") < DateAdd(DateInterval.Year, anzZeilen, stichtag) AndAlso "0" & (rowTw("bhv") + "0") & rowTw("bhh") > 0 Then
+                        If rowTw("stichtag") > stichtag AndAlso rowTw("stichtag") < DateAdd(DateInterval.Year, anzZeilen, stichtag) AndAlso CDbl("0" & rowTw("bhv")) + CDbl("0" & rowTw("bhh")) > 0 Then
                             mandantId = CLng(rowPerson("mid"))
                             If jeMandant Then
                                 ' Per client, a year row is keyed by year and client id. Otherwise
@@ -116,50 +116,50 @@ Partial Class frmCrystalRpSmall
                                         ' The "Teilwertverfahren" variant adds bht. Every other
                                         ' variant adds bhv + bhh.
                                         If dvPerserg(0)("berechnungsvariante") <> "Teilwertverfahren" Then
-                                            ' CSng("0" & x) turns a DBNull sum into "0", so the
+                                            ' CDbl("0" & x) turns a DBNull sum into "0", so the
                                             ' first addition starts at zero. A stored 12.5 becomes
                                             ' "012.5", which is still 12.5.
-                                            rowJahr("aktive") = CSng("0" & rowJahr("aktive")) + rowTw("bhv") + rowTw("bhh")
+                                            rowJahr("aktive") = CDbl("0" & rowJahr("aktive")) + rowTw("bhv") + rowTw("bhh")
                                         Else
-                                            rowJahr("aktive") = CSng("0" & rowJahr("aktive")) + rowTw("bht")
+                                            rowJahr("aktive") = CDbl("0" & rowJahr("aktive")) + rowTw("bht")
                                         End If
                                         rowJahr("anzaktive") = CSng("0" & rowJahr("anzaktive")) + 1
                                     Else
                                         If dvPerserg(0)("berechnungsvariante") <> "Teilwertverfahren" Then
-                                            rowJahr("rentnerNEu") = CSng("0" & rowJahr("rentnerNEu")) + rowTw("bhv") + rowTw("bhh")
+                                            rowJahr("rentnerNEu") = CDbl("0" & rowJahr("rentnerNEu")) + rowTw("bhv") + rowTw("bhh")
                                         Else
-                                            rowJahr("rentnerNEu") = CSng("0" & rowJahr("rentnerNEu")) + rowTw("bht")
+                                            rowJahr("rentnerNEu") = CDbl("0" & rowJahr("rentnerNEu")) + rowTw("bht")
                                         End If
                                         rowJahr("anzrentnerNEu") = CSng("0" & rowJahr("anzrentnerNEu")) + 1
                                     End If
                                 Case "ehem. Aktive(r)"
                                     If rowTw("Stichtag") < rentenEintritt Then
                                         If dvPerserg(0)("berechnungsvariante") <> "Teilwertverfahren" Then
-                                            rowJahr("unverfallbar") = CSng("0" & rowJahr("unverfallbar")) + rowTw("bhv") + rowTw("bhh")
+                                            rowJahr("unverfallbar") = CDbl("0" & rowJahr("unverfallbar")) + rowTw("bhv") + rowTw("bhh")
                                         Else
-                                            rowJahr("unverfallbar") = CSng("0" & rowJahr("unverfallbar")) + rowTw("bht")
+                                            rowJahr("unverfallbar") = CDbl("0" & rowJahr("unverfallbar")) + rowTw("bht")
                                         End If
                                         rowJahr("anzunverfallbar") = CSng("0" & rowJahr("anzunverfallbar")) + 1
                                     Else
                                         If dvPerserg(0)("berechnungsvariante") <> "Teilwertverfahren" Then
-                                            rowJahr("rentnerNEu") = CSng("0" & rowJahr("rentnerNEu")) + rowTw("bhv") + rowTw("bhh")
+                                            rowJahr("rentnerNEu") = CDbl("0" & rowJahr("rentnerNEu")) + rowTw("bhv") + rowTw("bhh")
                                         Else
-                                            rowJahr("rentnerNEu") = CSng("0" & rowJahr("rentnerNEu")) + rowTw("bht")
+                                            rowJahr("rentnerNEu") = CDbl("0" & rowJahr("rentnerNEu")) + rowTw("bht")
                                         End If
                                         rowJahr("anzrentnerNEu") = CSng("0" & rowJahr("anzrentnerNEu")) + 1
                                     End If
                                 Case "Rentner(in)", "Versorgungsempfänger"
                                     If dvPerserg(0)("berechnungsvariante") <> "Teilwertverfahren" Then
-                                        rowJahr("rentner") = CSng("0" & rowJahr("rentner")) + rowTw("bhv") + rowTw("bhh")
+                                        rowJahr("rentner") = CDbl("0" & rowJahr("rentner")) + rowTw("bhv") + rowTw("bhh")
                                     Else
-                                        rowJahr("rentner") = CSng("0" & rowJahr("rentner")) + rowTw("bht")
+                                        rowJahr("rentner") = CDbl("0" & rowJahr("rentner")) + rowTw("bht")
                                     End If
                                     rowJahr("anzrentner") = CSng("0" & rowJahr("anzrentner")) + 1
                                 Case "Witwe(r)"
                                     If dvPerserg(0)("berechnungsvariante") <> "Teilwertverfahren" Then
-                                        rowJahr("witwen") = CSng("0" & rowJahr("witwen")) + rowTw("bhv") + rowTw("bhh")
+                                        rowJahr("witwen") = CDbl("0" & rowJahr("witwen")) + rowTw("bhv") + rowTw("bhh")
                                     Else
-                                        rowJahr("witwen") = CSng("0" & rowJahr("witwen")) + rowTw("bht")
+                                        rowJahr("witwen") = CDbl("0" & rowJahr("witwen")) + rowTw("bht")
                                     End If
                                     rowJahr("anzwitwen") = CSng("0" & rowJahr("anzwitwen")) + 1
                                 Case "Invalide"
@@ -174,54 +174,55 @@ Partial Class frmCrystalRpSmall
                                             If CBool(dvPersdyn(0)("arjn")) Then
                                                 If rowTw("Stichtag") < rentenEintritt Then
                                                     If rowTw("bht") = 0 Then
-                                                        rowJahr("IR") = CSng("0" & rowJahr("IR")) + rowTw("bhv") + rowTw("bhh")
+                                                        rowJahr("IR") = CDbl("0" & rowJahr("IR")) + rowTw("bhv") + rowTw("bhh")
                                                     Else
-                                                        rowJahr("IR") = CSng("0" & rowJahr("IR")) + rowTw("bht")
+                                                        rowJahr("IR") = CDbl("0" & rowJahr("IR")) + rowTw("bht")
                                                     End If
                                                     rowJahr("anzIR") = CSng("0" & rowJahr("anzIR")) + 1
                                                 Else
                                                     If rowTw("bht") = 0 Then
-                                                        rowJahr("rentner") = CSng("0" & rowJahr("rentner")) + rowTw("bhv") + rowTw("bhh")
+                                                        rowJahr("rentner") = CDbl("0" & rowJahr("rentner")) + rowTw("bhv") + rowTw("bhh")
                                                     Else
-                                                        rowJahr("rentner") = CSng("0" & rowJahr("rentner")) + rowTw("bht")
+                                                        rowJahr("rentner") = CDbl("0" & rowJahr("rentner")) + rowTw("bht")
                                                     End If
                                                     rowJahr("anzrentner") = CSng("0" & rowJahr("anzrentner")) + 1
                                                 End If
                                             Else
                                                 If rowTw("bht") = 0 Then
-                                                    rowJahr("IR") = CSng("0" & rowJahr("IR")) + rowTw("bhv") + rowTw("bhh")
+                                                    rowJahr("IR") = CDbl("0" & rowJahr("IR")) + rowTw("bhv") + rowTw("bhh")
                                                 Else
-                                                    rowJahr("IR") = CSng("0" & rowJahr("IR")) + rowTw("bht")
+                                                    rowJahr("IR") = CDbl("0" & rowJahr("IR")) + rowTw("bht")
                                                 End If
                                                 rowJahr("anzIR") = CSng("0" & rowJahr("anzIR")) + 1
                                             End If
                                         Else
                                             If rowTw("bht") = 0 Then
-                                                rowJahr("IR") = CSng("0" & rowJahr("IR")) + rowTw("bhv") + rowTw("bhh")
+                                                rowJahr("IR") = CDbl("0" & rowJahr("IR")) + rowTw("bhv") + rowTw("bhh")
                                             Else
-                                                rowJahr("IR") = CSng("0" & rowJahr("IR")) + rowTw("bht")
+                                                rowJahr("IR") = CDbl("0" & rowJahr("IR")) + rowTw("bht")
                                             End If
                                             rowJahr("anzIR") = CSng("0" & rowJahr("anzIR")) + 1
                                         End If
                                     Else
                                         If rowTw("bht") = 0 Then
-                                            rowJahr("IR") = CSng("0" & rowJahr("IR")) + rowTw("bhv") + rowTw("bhh")
+                                            rowJahr("IR") = CDbl("0" & rowJahr("IR")) + rowTw("bhv") + rowTw("bhh")
                                         Else
-                                            rowJahr("IR") = CSng("0" & rowJahr("IR")) + rowTw("bht")
+                                            rowJahr("IR") = CDbl("0" & rowJahr("IR")) + rowTw("bht")
                                         End If
                                         rowJahr("anzIR") = CSng("0" & rowJahr("anzIR")) + 1
                                     End If
                                 Case "Waise", "Waise (lebensl. Zahlung)"
                                     If dvPerserg(0)("berechnungsvariante") <> "Teilwertverfahren" Then
-                                        rowJahr("WA") = CSng("0" & rowJahr("WA")) + rowTw("bhv") + rowTw("bhh")
+                                        rowJahr("WA") = CDbl("0" & rowJahr("WA")) + rowTw("bhv") + rowTw("bhh")
                                     Else
-                                        rowJahr("WA") = CSng("0" & rowJahr("WA")) + rowTw("bht")
+                                        rowJahr("WA") = CDbl("0" & rowJahr("WA")) + rowTw("bht")
                                     End If
                                     rowJahr("anzwa") = CSng("0" & rowJahr("anzwa")) + 1
                             End Select
                         End If
                     Next
                 Catch ex As Exception
+                    MsgBox("Fehler bei Person " & rowPerson("id") & ": " & ex.Message, MsgBoxStyle.Information, Baustein.header)
                 End Try
             Next
 

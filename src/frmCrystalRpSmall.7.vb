@@ -100,13 +100,14 @@ Partial Friend Class frmCrystalRpSmall
 				kategorie = cmbKategorie.Text
 				listenDruck(kategorie, mdsPersonen, mandanten)
 				If option_eakte AndAlso Not rptViewer.ReportSource Is Nothing Then
-					' Archiving requires the eakte option, a loaded report and exactly one entry
-					' in LetzteMandanten, meaning no ';' in that setting.
-					cmdArchive.Enabled = My.MySettings.Default.LetzteMandanten.Split(";".ToCharArray).Length = 1
+					' Archiving requires the eakte option, a loaded report, exactly one entry
+					' in LetzteMandanten, meaning no ';' in that setting, and the save permission.
+					cmdArchive.Enabled = My.MySettings.Default.LetzteMandanten.Split(";".ToCharArray).Length = 1 AndAlso berechtigungEakteSpeichern
 				Else
 					cmdArchive.Enabled = False
 				End If
 			Catch ex As Exception
+				MsgBox("Fehler beim Anzeigen des Berichtes: " & ex.Message)
 			End Try
 		Catch ex As Exception
 		End Try
@@ -234,9 +235,9 @@ Partial Friend Class frmCrystalRpSmall
 		
 		'die Mandanten holen
 		If actMandant = "-1" Then
-			mds = New clsMultiDS("Select id,MandantName,mitglied,Orgeinheit from mandant", "mandant", hpr5Conn)
+			mds = New clsMultiDS("Select id,MandantName,mitglied,Orgeinheit,isPlanungsMandant from mandant", "mandant", hpr5Conn)
 		Else
-			mds = New clsMultiDS("Select id,MandantName,mitglied,Orgeinheit from mandant where id in(" & actMandant & ")", "mandant", hpr5Conn)
+			mds = New clsMultiDS("Select id,MandantName,mitglied,Orgeinheit,isPlanungsMandant from mandant where id in(" & actMandant & ")", "mandant", hpr5Conn)
 		End If
 		
 		tbDTMandant = mds.DataTable("mandant")

@@ -49,8 +49,8 @@ Partial Friend Class frmCrystalRpSmall
                 Next
             Next
             ' The Vektoren table is built from PersVek, so PersVek must be loaded whenever
-            ' Vektoren is used.
-            If (hcoll.Contains("Vektoren")) Then
+            ' Vektoren is used, and it is added once.
+            If hcoll.Contains("Vektoren") AndAlso Not hcoll.Contains("PersVek") Then
                 hcoll.Add("PersVek", "PersVek", Nothing, Nothing)
             End If
 
@@ -109,12 +109,12 @@ Partial Friend Class frmCrystalRpSmall
                         End If
                         If hcoll.Contains("PersTW") Then
                             mds.Add("Select * from PersTW where Persid in (" & personenIDsliste & ") order by Stichtag", "PersTW", False, Nothing, True)
-                            ' If there is no PersTW row but a result exists, one row dated at the
-                            ' first result's ErgStichtag is added, so that table is not empty in
-                            ' the report.
-                            If (mds.DataTable("Perstw").Rows.Count = 0) AndAlso (mds.DataTable("PersErg").Rows.Count > 0) Then
+                            ' If there is no PersTW row but a loaded result exists, one row for the
+                            ' first result's person, dated at its ErgStichtag, is added, so that
+                            ' table is not empty in the report.
+                            If (mds.DataTable("Perstw").Rows.Count = 0) AndAlso hcoll.Contains("PersErg") AndAlso (mds.DataTable("PersErg").Rows.Count > 0) Then
                                 newRow = mds.DataTable("Perstw").NewRow()
-                                newRow.Item("Persid") = personenIDs
+                                newRow.Item("Persid") = mds.DataTable("PersErg").Rows(0).Item("Persid")
                                 newRow.Item("Stichtag") = mds.DataTable("PersErg").Rows(0).Item("ErgStichtag")
                                 mds.DataTable("Perstw").Rows.Add(newRow)
                             End If
@@ -294,9 +294,9 @@ Partial Friend Class frmCrystalRpSmall
                         connAttr.Value = True
                     Case "SSO Enabled"
                         connAttr.Value = False
-                    ' Attributes not listed above keep their values.
+                    ' Attributes not listed above keep their values; only a debugger stops here.
                     Case Else
-                        System.Diagnostics.Debugger.Break()
+                        If System.Diagnostics.Debugger.IsAttached Then System.Diagnostics.Debugger.Break()
                 End Select
             Next
         Catch ex As Exception

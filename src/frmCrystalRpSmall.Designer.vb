@@ -462,7 +462,7 @@ Partial Class frmCrystalRpSmall
         StatusStrip1.AutoSize = False
         StatusStrip1.Dock = System.Windows.Forms.DockStyle.None
         StatusStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.status})
-        StatusStrip1.Location = New System.Drawing.Point(0, 717)
+        StatusStrip1.Location = New System.Drawing.Point(0, 694)
         StatusStrip1.Name = "StatusStrip1"
         StatusStrip1.Size = New System.Drawing.Size(268, 18)
         StatusStrip1.TabIndex = 2

@@ -28,14 +28,14 @@ Friend Class frmLogin
     ''' <param name="userId">User-ID</param>
     ''' <param name="action">"Account": anlegen neuer Benutzer</param>
     Friend Sub init(server As String, db As String, authMode As String, userId As String, action As String)
+        ' Runs first: restoring the stored auth mode fires chkWinAuth_CheckedChanged, which sets
+        ' privAuthMode. The values passed in are set after it, so Load applies them.
+        fillCmbServer()
         privServer = server
         privDB = db
         privAuthMode = authMode
         privUserId = userId
         privAction = action
-        ' Runs before Load, so Load can still overwrite the server and auth mode restored here
-        ' with the values passed in.
-        fillCmbServer()
     End Sub
 
     Private Sub cmdOK_Click(sender As Object, e As EventArgs) Handles cmdOK.Click
@@ -136,12 +136,13 @@ Friend Class frmLogin
                     End If
                 End If
             Else    'Anmeldung nur für Server
-                If privAction = "Anmelden" Then
+                If TypeOf privConn.CallSQL("select 1", True, True) Is Exception Then
                     MessageBox.Show("Keine Zugriffsberechtigung für diesen Server", "Fehler bei Anmeldung", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                    Exit Sub
                 End If
-                Exit Sub
             End If
-            ' Only reached after every access check passed. Each failed check leaves this False.
+            ' Only reached after every access check passed, or after the server answered for an
+            ' action other than "Anmelden". Each failed check leaves this False.
             privLoginSuccess = True
             If privAction = "Anmelden" Then
                 Me.Close()
@@ -413,7 +414,8 @@ Friend Class frmLogin
     End Sub
     ''' <summary>
     ''' Stored format is "server;True|server;False", most recent first. The auth flag is the Boolean
-    ''' text, so CBool reads it back. An existing entry is dropped case-insensitively before being
+    ''' text, so CBool reads it back. An entry for the same server, whatever its flag, is dropped
+    ''' case-insensitively before being
     ''' re-added at the front. Example: "srvA;False" plus srvB with Windows login gives
     ''' "srvB;True|srvA;False".
     ''' </summary>
@@ -429,7 +431,7 @@ Friend Class frmLogin
         End If
         servList = My.Settings.SQLServer.Split(New Char() {"|"c})
         For j = 0 To servList.Length - 1
-            If servList(j).ToUpper = buf.ToUpper Then servList(j) = ""
+            If servList(j).Split(";"c)(0).ToUpper = serverName.ToUpper Then servList(j) = ""
         Next
         buf = buf & "|" & Join(servList, "|").Replace("||", "|")
 

@@ -107,13 +107,13 @@ Public Module providerFactory
     Friend Function GetParameter(prov As AdoNetProvider, iName As String, type As Integer) As IDataParameter
         Select Case prov
             Case AdoNetProvider.OLEDB, AdoNetProvider.JET
-                Dim parm As New OleDbParameter(iName, GetOleDbTypeFromSqlDbType(CType(type, SqlDbType), prov))
+                Dim parm As New OleDbParameter(iName, CType(GetOleDbTypeFromSqlDbType(CType(type, SqlDbType), prov), OleDbType))
                 Return parm
             Case AdoNetProvider.SQLClient
-                Dim parm As New SqlParameter(iName, type)
+                Dim parm As New SqlParameter(iName, CType(type, SqlDbType))
                 Return parm
             Case Else
-                Dim parm As New SqlParameter(iName, type)
+                Dim parm As New SqlParameter(iName, CType(type, SqlDbType))
                 Return parm
         End Select
     End Function

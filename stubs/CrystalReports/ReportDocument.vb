@@ -90,6 +90,9 @@ Namespace CrystalDecisions.CrystalReports.Engine
 
         Public Sub Close()
         End Sub
+
+        Public Sub Dispose()
+        End Sub
     End Class
 
 End Namespace

@@ -58,4 +58,12 @@ Public Class DatenbankTests
         Assert.Equal(1, GlobalVars.hpr5Conn.CallSQL("UPDATE Syspar SET Wert='151' WHERE Code='Release'", False))
         Assert.Equal("151", GlobalVars.hpr5Conn.CallSQL("SELECT Wert FROM Syspar WHERE Code='Release'", True))
     End Sub
+
+    <Fact>
+    Public Sub GetParameter_mitTypcode_setztDenTypUndKeinenWert()
+        Dim parameter = DirectCast(providerFactory.GetParameter(providerFactory.AdoNetProvider.SQLClient, "@sequence", SqlDbType.NVarChar), SqlClient.SqlParameter)
+
+        Assert.Equal(SqlDbType.NVarChar, parameter.SqlDbType)
+        Assert.Null(parameter.Value)
+    End Sub
 End Class

@@ -24,6 +24,11 @@ Public Class HochrechnungTests
         ' Only Stichtag < date < Stichtag + 21 years: 31.12.2024 and 31.12.2046 are left out.
         Assert.Equal({2025, 2026}, ds.Tables("Hochrechnung").Rows.Cast(Of DataRow).Select(Function(r) CInt(r("jahr"))).Distinct().OrderBy(Function(j) j))
         Assert.Equal(3, ds.Tables("Mandant").Rows.Count)
+
+        ' Eight-digit amounts keep their cents in the sums.
+        GlobalVars.hpr5Conn.CallSQL("UPDATE PersTW SET bwg=12345678.91 WHERE persid=3 AND alteramst=75", False)
+        Dim rentner = TORLALIN.getHochrechnungMDS(-1, True).Tables("Hochrechnung").Select("jahr=2025 AND mid=2").Single()("rentner")
+        Assert.Equal(12592592.4882, CDbl(rentner), 4)
     End Sub
 
     <Fact>

@@ -1,3 +1,4 @@
+Imports Microsoft.Win32
 Imports System.Windows.Forms
 Imports SyraVan
 
@@ -17,6 +18,17 @@ Public Class StartTests
             Assert.Contains("Hochrechnung.frx", listen)
         Finally
             form.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub hpr5ApplicationPath_ohneSchluesselDesHpr_istLeer()
+        TestUmgebung.vorbereiten()
+        Registry.CurrentUser.DeleteSubKeyTree("Software\Qualelio Information GmbH\Pensionsrückstellung V.5")
+        Try
+            Assert.Equal("", Settings.hpr5ApplicationPath)
+        Finally
+            TestUmgebung.vorbereiten()
         End Try
     End Sub
 
