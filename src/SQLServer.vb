@@ -78,7 +78,7 @@ Module sqlServer
             regKey.Close()
 
         Catch ex As Exception
-            MsgBox("Der Eintrag " + key + " kann nicht aus der Windows Registry gelesen werden", 0, header)
+            MsgBox("Der Eintrag " + key + " kann nicht aus der Windows Registry gelesen werden", MsgBoxStyle.OkOnly, header)
         End Try
         Return value
     End Function

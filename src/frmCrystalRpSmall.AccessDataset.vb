@@ -93,7 +93,7 @@ Partial Friend Class frmCrystalRpSmall
                              mdsPersonen As clsMultiDS, ByVal isDSPrintServer As Boolean) As clsMultiDS
         ' isDSPrintServer decides which loader builds the data set.
         If isDSPrintServer Then
-            Return fillisDSPrintServer(actMandant, reportDocument, kategorie, mdsPersonen)
+            Return fillPrintServerDataset(actMandant, reportDocument, kategorie, mdsPersonen)
         Else
             Return fillAccessDataset(actMandant, reportDocument, kategorie, mdsPersonen)
         End If
@@ -210,7 +210,7 @@ Partial Friend Class frmCrystalRpSmall
                     mds.Add("Select * from PersDyn where persid in( select id from person where mid in (" & mid & "))", "PersDyn", False, Nothing, True)
                     'Optimierung
                     'Prüfen, ob PersTW für RV-Daten benötigt wird
-                    If col.Contains("PersTW") AndAlso col.Contains("PersTW") Then
+                    If col.Contains("PersTW") Then
                         Debug.Print(" in Mandant FillAccessDataSet in if PErsTw")
                         zzjahre = Settings.getSysPar("AnzTeilwertZeilen", "5")
                         mds.Add("Select * from PersTW tw where bwg>0 and ( year(Stichtag)< " & zzjahre & " + year((Select ergstichtag from perserg where perserg.PersId = tw.persid))) " _
@@ -273,9 +273,9 @@ Partial Friend Class frmCrystalRpSmall
 
                     Catch exep As Exception
                         If mds Is Nothing Then
-                            MsgBox("Fehler in Zeile 236: " & exep.Message, 48, Baustein.header)
+                            MsgBox("Fehler in Zeile 236: " & exep.Message, MsgBoxStyle.Exclamation, Baustein.header)
                         Else
-                            MsgBox("Fehler in Zeile 236: " & exep.Message & vbCrLf & "Tabelle: " & mds.tableName, 48, Baustein.header)
+                            MsgBox("Fehler in Zeile 236: " & exep.Message & vbCrLf & "Tabelle: " & mds.tableName, MsgBoxStyle.Exclamation, Baustein.header)
                         End If
                         Return Nothing
                     End Try
@@ -312,14 +312,14 @@ Partial Friend Class frmCrystalRpSmall
                     mds.Add(PerVekSQL, "Vektoren", False, Nothing, False)
                 End If
             Catch ex As Exception
-                MsgBox("Fehler in Zeile 325: " & ex.Message, 48, Baustein.header)
+                MsgBox("Fehler in Zeile 325: " & ex.Message, MsgBoxStyle.Exclamation, Baustein.header)
                 Return Nothing
             End Try
             If aktMID > -1 Then
             End If
             Return mds
         Catch e As Exception
-            MsgBox("Fehler in Zeile 490: " & e.Message & vbCrLf & e.StackTrace, 48, Baustein.header)
+            MsgBox("Fehler in Zeile 490: " & e.Message & vbCrLf & e.StackTrace, MsgBoxStyle.Exclamation, Baustein.header)
         Finally
             ' Runs on every path, including the early returns, so the connection is not left open.
             If Not GlobalVars.hpr5Conn.isClosed Then GlobalVars.hpr5Conn.CloseConn()
@@ -339,7 +339,7 @@ Partial Friend Class frmCrystalRpSmall
                 showReport(cmbReports.Text, kategorie, mdsPersonen, mandanten)
             End If
         Catch ex As Exception
-            MsgBox(Err.Description, 48, Baustein.header)
+            MsgBox(Err.Description, MsgBoxStyle.Exclamation, Baustein.header)
         End Try
         Cursor = Cursors.Default
     End Sub

@@ -118,12 +118,10 @@ Partial Friend Class frmCrystalRpSmall
 		' A document already filled by an earlier call is exported as it stands. reportName and
 		' mandant are only used when no document exists yet.
 		If repDocExpo Is Nothing Then
-			Dim startTime As DateTime = Now
 			repDocExpo = fill_report(mandant, reportName, kategorie, mdsPersonen)
 		End If
 		' The file extension is appended here, so expoPath must not carry one.
 		repDocExpo.ExportToDisk(CrystalDecisions.Shared.ExportFormatType.PortableDocFormat, expoPath & ".pdf")
-		Dim endTime As DateTime = Now
 		' Lets the UI process pending messages after a long export.
 		System.Windows.Forms.Application.DoEvents()
 	End Sub
@@ -214,24 +212,23 @@ Partial Friend Class frmCrystalRpSmall
 	''' </summary>
 	Private Function getZufDS(ByVal actMandant As String) As dsZuf
 		Dim ds As New dsZuf
-		Dim dt, tbDTMandant, tbDTRueckst, DTRueckstRow As DataTable
+		Dim dt, tbDTMandant, tbDTRueckst, tbDTZufMandant As DataTable
 		Dim dr, drn As DataRow
 		Dim has2005G, has1998 As Boolean
-		Dim manEnum, stichEnum As Integer
+		Dim jahrIndex, summenIndex As Integer
 		Dim mds As clsMultiDS
 		Dim rueckstellungTW(), rueckstellungLA() As Single
-		Dim verauschen As New Collection
 		' Indices 0 to 10 are available, but the query below only returns years Stichtag to
-		' Stichtag+6, so manEnum stays between 0 and 6.
+		' Stichtag+6, so jahrIndex stays between 0 and 6.
 		ReDim rueckstellungTW(10)
 		ReDim rueckstellungLA(10)
 		Dim stichTag As DateTime = getSysPar("Stichtag", defStichtag)
-		Dim StichYear, StichYear5 As Integer
+		Dim StichYear, StichYearBis As Integer
 		
-		StichYear = CType(stichTag, DateTime).Year
+		StichYear = stichTag.Year
 		' The query reaches one year past the last printed year (index 4) because each addition
 		' needs the reserve of the next year (index 5).
-		StichYear5 = StichYear + 6
+		StichYearBis = StichYear + 6
 		
 		'die Mandanten holen
 		If actMandant = "-1" Then
@@ -242,7 +239,7 @@ Partial Friend Class frmCrystalRpSmall
 		
 		tbDTMandant = mds.DataTable("mandant")
 		tbDTRueckst = ds.dt
-		DTRueckstRow = ds.mandant
+		tbDTZufMandant = ds.mandant
 		'Loop through mandanten
 		For Each mr As DataRow In tbDTMandant.Rows
 			has1998 = False
@@ -252,8 +249,8 @@ Partial Friend Class frmCrystalRpSmall
 			Array.Clear(rueckstellungTW, 0, rueckstellungTW.Length)
 			
 			'Mandanten in Result Dataset einbauen
-			dr = DTRueckstRow.NewRow
-			DTRueckstRow.Rows.Add(dr)
+			dr = tbDTZufMandant.NewRow
+			tbDTZufMandant.Rows.Add(dr)
 			dr("mid") = mr("id")
 			dr("OE") = mr("orgeinheit")
 			dr("mitglied") = mr("mitglied")
@@ -263,7 +260,7 @@ Partial Friend Class frmCrystalRpSmall
 			'Befülle DataTab mit Person, die Mandantenweise abholen, da die Daten zum Teil größer ist
 			Dim strSQL As String = "SELECT perstw.*,person.mid,person.Personengruppe,PersErg.berechnungsvariante,person.versorgungsart,ergrichttafel " _
 										& "FROM Person INNER JOIN (perserg INNER JOIN perstw ON perserg.persid = perstw.persid) ON (Person.ID = perstw.PersId) AND (Person.ID = perserg.PersId) " _
-										& "WHERE (((Year([perstw].[stichtag]))>=" & CStr(StichYear) & " And (Year([perstw].[stichtag]))<=" & CStr(StichYear5) & ")) and mid=" & mr("id")
+										& "WHERE (((Year([perstw].[stichtag]))>=" & CStr(StichYear) & " And (Year([perstw].[stichtag]))<=" & CStr(StichYearBis) & ")) and mid=" & mr("id")
 			mds = New clsMultiDS(strSQL, "perstw", hpr5Conn)
 			dt = mds.DataTable("perstw")
 			
@@ -271,31 +268,31 @@ Partial Friend Class frmCrystalRpSmall
 				stichTag = r("stichtag")
 				' The year offset is the array index. A row dated two years after the Stichtag
 				' year adds to index 2.
-				manEnum = stichTag.Year - StichYear
+				jahrIndex = stichTag.Year - StichYear
 				Select Case r("Personengruppe")
 					' Active members and "Beamte auf Zeit" use twg under Teilwertverfahren and bwg
 					' otherwise.
 					Case "Aktive(r)", "Beamte auf Zeit"
 						If r("berechnungsvariante") = "Teilwertverfahren" Then
-							rueckstellungTW(manEnum) += r("twg")
+							rueckstellungTW(jahrIndex) += r("twg")
 						Else
-							rueckstellungTW(manEnum) += r("bwg")
+							rueckstellungTW(jahrIndex) += r("bwg")
 						End If
 					Case "ehem. Aktive(r)"
 						' Former active members use twg only when both Teilwertverfahren and
 						' Beamtenversorgung apply. Every other case uses bwg.
 						If r("berechnungsvariante") = "Teilwertverfahren" Then
 							If r("versorgungsart") = "Beamtenversorgung" Then
-								rueckstellungTW(manEnum) += r("twg")
+								rueckstellungTW(jahrIndex) += r("twg")
 							Else
-								rueckstellungTW(manEnum) += r("bwg")
+								rueckstellungTW(jahrIndex) += r("bwg")
 							End If
 						Else
-							rueckstellungTW(manEnum) += r("bwg")
+							rueckstellungTW(jahrIndex) += r("bwg")
 						End If
 					' Every other group counts as LA and always uses bwg.
 					Case Else ' LA Person
-						rueckstellungLA(manEnum) += r("bwg")
+						rueckstellungLA(jahrIndex) += r("bwg")
 				End Select
 				' These flags become true if any row of the client uses that table, and they are
 				' copied into every year row.
@@ -304,19 +301,19 @@ Partial Friend Class frmCrystalRpSmall
 			Next 
 			
 			'Rückstellung und Zuführung als Summenloop anhängen
-			For stichEnum = 0 To 4
+			For summenIndex = 0 To 4
 				drn = tbDTRueckst.NewRow
 				tbDTRueckst.Rows.Add(drn)
 				drn.Item("mid") = mr.Item("id")
-				drn.Item("stichtag") = stichEnum + StichYear
-				drn.Item("jahr") = stichEnum + StichYear
-				drn.Item("rueckstellung") = rueckstellungTW(stichEnum)
-				drn.Item("rueckstellungLa") = rueckstellungLA(stichEnum)
-				drn.Item("rueckstellungGes") = rueckstellungTW(stichEnum) + rueckstellungLA(stichEnum)
+				drn.Item("stichtag") = summenIndex + StichYear
+				drn.Item("jahr") = summenIndex + StichYear
+				drn.Item("rueckstellung") = rueckstellungTW(summenIndex)
+				drn.Item("rueckstellungLa") = rueckstellungLA(summenIndex)
+				drn.Item("rueckstellungGes") = rueckstellungTW(summenIndex) + rueckstellungLA(summenIndex)
 				' The addition is next year minus this year. For example, TW 100 at index 0 and
 				' 130 at index 1 give an addition of 30 for index 0.
-				drn.Item("zufuehrung") = rueckstellungTW(stichEnum + 1) - rueckstellungTW(stichEnum)
-				drn.Item("zufuehrungLa") = rueckstellungLA(stichEnum + 1) - rueckstellungLA(stichEnum)
+				drn.Item("zufuehrung") = rueckstellungTW(summenIndex + 1) - rueckstellungTW(summenIndex)
+				drn.Item("zufuehrungLa") = rueckstellungLA(summenIndex + 1) - rueckstellungLA(summenIndex)
 				drn.Item("zufuehrungGes") = drn.Item("zufuehrung") + drn.Item("zufuehrungLa")
 				drn.Item("h1998") = has1998
 				drn.Item("h2005G") = has2005G
@@ -337,7 +334,7 @@ Partial Friend Class frmCrystalRpSmall
 	''' report, matched case-insensitively. If reading the parameters throws, the remaining options
 	''' stay disabled.
 	''' </summary>
-	Private Sub handleChekboxes2(ByVal rpt As CrystalDecisions.CrystalReports.Engine.ReportDocument)
+	Private Sub handleCheckboxes2(ByVal rpt As CrystalDecisions.CrystalReports.Engine.ReportDocument)
 		cmbCRXSeitenzahl.Enabled = False
 		chkDruckDatum.Enabled = False
 		chkGetrennt.Enabled = False

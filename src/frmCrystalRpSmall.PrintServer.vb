@@ -8,7 +8,7 @@ Partial Friend Class frmCrystalRpSmall
     ''' kategorie and mdsPersonen hide the fields of the same name. Returns Nothing for any other
     ''' kategorie and after any error.
     ''' </summary>
-    Private Function fillisDSPrintServer(ByVal actMandant As String, ByRef reportDocument As  _
+    Private Function fillPrintServerDataset(ByVal actMandant As String, ByRef reportDocument As  _
                                          ReportDocument, ByVal kategorie As String, ByVal mdsPersonen As clsMultiDS) As clsMultiDS
         Dim hstr As String = ""
         Dim hMandanten As String
@@ -215,7 +215,6 @@ Partial Friend Class frmCrystalRpSmall
     ''' because subreport tables carry their own connection.
     ''' </summary>
     Private Sub logonServerRep(ByVal reportDocument As ReportDocument)
-        Dim additionalServerParams As New DbConnectionAttributes()
         Dim tableLogOnInfo As New TableLogOnInfo
         tableLogOnInfo.ConnectionInfo.ServerName = hpr5Conn.source
         tableLogOnInfo.ConnectionInfo.DatabaseName = hpr5Conn.db
@@ -260,8 +259,8 @@ Partial Friend Class frmCrystalRpSmall
             End With
             Dim connAttr As NameValuePair2
             ' Points each table's query engine attributes at SQL Server through OLE DB (ADO).
-            For logInfo As Integer = 0 To crxTable.LogOnInfo.ConnectionInfo.Attributes.Collection.Count - 1
-                connAttr = CType(crxTable.LogOnInfo.ConnectionInfo.Attributes.Collection(logInfo), _
+            For attrIndex As Integer = 0 To crxTable.LogOnInfo.ConnectionInfo.Attributes.Collection.Count - 1
+                connAttr = CType(crxTable.LogOnInfo.ConnectionInfo.Attributes.Collection(attrIndex), _
                 NameValuePair2)
                 Select Case connAttr.Name
                     Case "Database DLL"

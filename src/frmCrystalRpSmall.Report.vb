@@ -392,8 +392,8 @@ Partial Friend Class frmCrystalRpSmall
                                     logonInfo.ConnectionInfo.UserID = ""
                                     logonInfo.ConnectionInfo.Password = hppw()
 
-                                    For Each tblObj As Object In rpt.Database.Tables
-                                        tblObj.ApplyLogOnInfo(logonInfo)
+                                    For Each t In rpt.Database.Tables
+                                        t.ApplyLogOnInfo(logonInfo)
                                     Next
 
 
@@ -425,13 +425,13 @@ Partial Friend Class frmCrystalRpSmall
                 ' globSortField "A" it becomes Name, otherwise PersNr. If setting Name fails, the
                 ' loop exits without falling back to PersNr.
                 If tbl.Name = "Person" Then
-                    Dim sortedList As String = exportBaustein.globSortField
+                    Dim sortOrder As String = exportBaustein.globSortField
 
                     For Each sortFld As CrystalDecisions.CrystalReports.Engine.SortField In rpt.DataDefinition.SortFields
 
                         If sortFld.Field.FormulaName.ToLower = "{person.name}" Or sortFld.Field.FormulaName.ToLower = "{person.persnr}" Then
 
-                            If sortedList = "A" Then
+                            If sortOrder = "A" Then
                                 Try
                                     sortFld.Field = CType(rpt.Database.Tables("Person").Fields("Name"), CrystalDecisions.CrystalReports.Engine.FieldDefinition)
                                     Exit For
@@ -480,7 +480,7 @@ Partial Friend Class frmCrystalRpSmall
                 pnlFilter.Enabled = False
         End Select
         reportFile = ReportDesc.getReportFileFromTitle(cmbReports.Text, takeReportDir, "Reports")
-        handleChekboxes(reportFile)
+        handleCheckboxes(reportFile)
         Me.Cursor = Cursors.Default
     End Sub
 

@@ -349,7 +349,7 @@ Partial Friend Class frmCrystalRpSmall
         Dim reportFileName = getReportFileName(cmbReports.Text)
         loadParameterList()
 
-        handleChekboxes(reportFileName)
+        handleCheckboxes(reportFileName)
         ' The label is laid exactly over the combo and hidden first, so every selection starts
         ' from the combo being shown.
         lblVarianteAbzinsung.Size = cmbZinsanteil.Size

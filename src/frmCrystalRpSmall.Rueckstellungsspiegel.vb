@@ -24,9 +24,9 @@ Partial Friend Class frmCrystalRpSmall
     Private Function getTeilwertEntwicklungMDS(ByVal mid As Long, ByVal jeMandant As Boolean, ByVal useBarwerte As Boolean) As DataSet
 
         Dim dr As DataRow
-        Dim DRTW As DataRow
-        Dim DRPERSDYN As DataRow
-        Dim DRSSP As DataRow()
+        Dim rowPerson As DataRow
+        Dim rowTw As DataRow
+        Dim arrJahr As DataRow()
         Dim dv As DataView
         Dim jahre As Integer
         Dim DVPersdyn As DataView
@@ -48,10 +48,10 @@ Partial Friend Class frmCrystalRpSmall
             Dim dttw As DataTable
             Dim dtmd As DataTable
             Dim mds As clsMultiDS
-            Dim dtemp As Date
-            Dim rteintt As Date
+            Dim stichtag As Date
+            Dim rentenEintritt As Date
             Dim rbvar As String
-            Dim midold As Long
+            Dim mandantId As Long
 
             dt = dsrs.Tables(0)
 
@@ -85,16 +85,16 @@ Partial Friend Class frmCrystalRpSmall
             dv = mds.DataTable("perserg").DefaultView
 
 
-            For Each DRTW In mds.DataTable("person").Rows
+            For Each rowPerson In mds.DataTable("person").Rows
                 ' An error on one person is shown and drops the rest of that person's rows, and
                 ' the loop goes on with the next person.
                 Try
 
-                    Dim DRS As DataRow()
-                    ' DRS holds this person's perstw rows. Only the first perserg row is used
+                    Dim arrPerstw As DataRow()
+                    ' arrPerstw holds this person's perstw rows. Only the first perserg row is used
                     ' below.
-                    DRS = dttw.Select("persid=" & DRTW("id"))
-                    dv.RowFilter = "persid=" & DRTW("id")
+                    arrPerstw = dttw.Select("persid=" & rowPerson("id"))
+                    dv.RowFilter = "persid=" & rowPerson("id")
                     ' People with no perserg row or no ergstichtag are left out of every total.
                     If dv.Count = 0 Then
                         Continue For
@@ -106,40 +106,40 @@ Partial Friend Class frmCrystalRpSmall
 
                     ' The retirement entry date decides whether a year counts as active or as
                     ' drawing a pension.
-                    rteintt = exportBaustein.getRentenEintrittsDatum(dv.Item(0)("ErgRenteAb"), DRTW("gebdat"))
+                    rentenEintritt = exportBaustein.getRentenEintrittsDatum(dv.Item(0)("ErgRenteAb"), rowPerson("gebdat"))
 
 
-                    dtemp = dv.Item(0)("ergstichtag")
+                    stichtag = dv.Item(0)("ergstichtag")
                     rbvar = dv.Item(0)("berechnungsvariante")
 
-                    For Each DRPERSDYN In DRS
+                    For Each rowTw In arrPerstw
                         ' Keeps years from ergstichtag up to, but not including, ergstichtag plus
                         ' the year count. For example, 31.12.2020 with 5 years keeps 2020 through
                         ' 2024, and 31.12.2025 is excluded.
-                        If DRPERSDYN("stichtag") >= dtemp AndAlso DRPERSDYN("stichtag") < DateAdd(DateInterval.Year, jahre, dtemp) Then
-                            midold = DRTW("mid")
+                        If rowTw("stichtag") >= stichtag AndAlso rowTw("stichtag") < DateAdd(DateInterval.Year, jahre, stichtag) Then
+                            mandantId = rowPerson("mid")
                             If jeMandant Then
                                 ' Without jeMandant, all clients share one row per year, and its
                                 ' mid ends up as that of the last person added.
-                                DRSSP = dt.Select("Jahr=" & CDate(DRPERSDYN("stichtag")).Year & " AND mid=" & midold)
+                                arrJahr = dt.Select("Jahr=" & CDate(rowTw("stichtag")).Year & " AND mid=" & mandantId)
                             Else
-                                DRSSP = dt.Select("Jahr=" & CDate(DRPERSDYN("stichtag")).Year)
+                                arrJahr = dt.Select("Jahr=" & CDate(rowTw("stichtag")).Year)
                             End If
 
-                            If DRSSP.Length = 0 Then
+                            If arrJahr.Length = 0 Then
                                 dr = dt.NewRow
 
                                 ' 2005G and 1998 start at 0 and become 1 once any person in the
                                 ' row uses that table.
                                 dt.Rows.Add(dr)
-                                dr("jahr") = CDate(DRPERSDYN("stichtag")).Year
+                                dr("jahr") = CDate(rowTw("stichtag")).Year
                                 dr("2005G") = 0
                                 dr("1998") = 0
 
                             Else
-                                dr = DRSSP(0)
+                                dr = arrJahr(0)
                             End If
-                            dr("mid") = midold
+                            dr("mid") = mandantId
 
                             If dv.Item(0)("ergRichttafel") = "Heubeck2005G" Then
                                 dr("2005G") = 1
@@ -149,90 +149,88 @@ Partial Friend Class frmCrystalRpSmall
                                 dr("1998") = 1
                             End If
 
-                            Dim imstP As String
-                            imstP = DRTW("personengruppe").ToString
-                            Select Case imstP
+                            Select Case rowPerson("personengruppe").ToString
                                 Case "Aktive(r)"
-                                    If DRPERSDYN("Stichtag") < rteintt Then
+                                    If rowTw("Stichtag") < rentenEintritt Then
                                         ' BilMoG results, or a request for present values, sum
                                         ' bwg. All other cases sum twg.
                                         If rbvar.ToLower = "bilmog" Or useBarwerte Then
                                             ' A zero or empty amount skips this year entirely, so
                                             ' the person is not counted either.
-                                            If "0" & DRPERSDYN("bwg") = 0 Then
+                                            If "0" & rowTw("bwg") = 0 Then
                                                 Continue For
                                             End If
                                             ' Prefixing "0" turns an empty or null cell into 0
                                             ' before the first addition. For example, null gives
                                             ' "0", which is 0, and 12.5 gives "012.5", which is
                                             ' 12.5.
-                                            dr("aktive") = CDbl("0" & dr("aktive")) + DRPERSDYN("bwg")
+                                            dr("aktive") = CDbl("0" & dr("aktive")) + rowTw("bwg")
                                         Else
-                                            If "0" & DRPERSDYN("twg") = 0 Then
+                                            If "0" & rowTw("twg") = 0 Then
                                                 Continue For
                                             End If
-                                            dr("aktive") = CDbl("0" & dr("aktive")) + DRPERSDYN("twg")
+                                            dr("aktive") = CDbl("0" & dr("aktive")) + rowTw("twg")
                                         End If
                                         dr("anzaktive") = CSng("0" & dr("anzaktive")) + 1
                                     Else
                                         ' Actives past their retirement entry date are counted as
                                         ' new pensioners, using bwg.
-                                        dr("rentnerNeu") = CDbl("0" & dr("rentnerNEu")) + DRPERSDYN("bwg")
+                                        dr("rentnerNeu") = CDbl("0" & dr("rentnerNEu")) + rowTw("bwg")
                                         dr("anzrentnerNEu") = CSng("0" & dr("anzrentnerNEu")) + 1
                                     End If
 
                                 Case "ehem. Aktive(r)"
                                     ' Former employees before retirement count as vested
                                     ' entitlements, and afterwards as new pensioners.
-                                    If DRPERSDYN("Stichtag") < rteintt Then
-                                        dr("unverfallbar") = CDbl("0" & dr("unverfallbar")) + DRPERSDYN("bwg")
+                                    If rowTw("Stichtag") < rentenEintritt Then
+                                        dr("unverfallbar") = CDbl("0" & dr("unverfallbar")) + rowTw("bwg")
                                         dr("anzunverfallbar") = CSng("0" & dr("anzunverfallbar")) + 1
                                     Else
-                                        dr("rentnerNEu") = CDbl("0" & dr("rentnerNEu")) + DRPERSDYN("bwg")
+                                        dr("rentnerNEu") = CDbl("0" & dr("rentnerNEu")) + rowTw("bwg")
                                         dr("anzrentnerNEu") = CSng("0" & dr("anzrentnerNEu")) + 1
                                     End If
 
 
                                 Case "Rentner(in)", "Versorgungsempfänger"
-                                    dr("rentner") = CDbl("0" & dr("rentner")) + DRPERSDYN("bwg")
+                                    dr("rentner") = CDbl("0" & dr("rentner")) + rowTw("bwg")
                                     dr("anzrentner") = CSng("0" & dr("anzrentner")) + 1
 
 
                                 Case "Witwe(r)"
-                                    dr("witwen") = CDbl("0" & dr("witwen")) + DRPERSDYN("bwg")
+                                    dr("witwen") = CDbl("0" & dr("witwen")) + rowTw("bwg")
                                     dr("anzwitwen") = CSng("0" & dr("anzwitwen")) + 1
                                 Case "Invalide"
 
                                     ' Dynamik-Tariff-Prüfung
-                                    If DRTW("versorgungsart") = "Dynamik" Then
+                                    If rowPerson("versorgungsart") = "Dynamik" Then
                                         ' Only when exactly one persdyn row exists and its arjn is
                                         ' set are invalids split by retirement date. Every other
                                         ' case goes to IR.
-                                        DVPersdyn.RowFilter = "persid=" & DRTW("id")
+                                        DVPersdyn.RowFilter = "persid=" & rowPerson("id")
                                         If DVPersdyn.Count = 1 Then
                                             If DVPersdyn.Item(0)("arjn") Then
-                                                If DRPERSDYN("Stichtag") < rteintt Then
-                                                    dr("IR") = CDbl("0" & dr("IR")) + DRPERSDYN("bwg")
+                                                If rowTw("Stichtag") < rentenEintritt Then
+                                                    dr("IR") = CDbl("0" & dr("IR")) + rowTw("bwg")
                                                     dr("anzIR") = CSng("0" & dr("anzIR")) + 1
                                                 Else
-                                                    dr("rentner") = CDbl("0" & dr("rentner")) + DRPERSDYN("bwg")
+                                                    dr("rentner") = CDbl("0" & dr("rentner")) + rowTw("bwg")
                                                     dr("anzrentner") = CSng("0" & dr("anzrentner")) + 1
                                                 End If
                                             Else
-                                                dr("IR") = CDbl("0" & dr("IR")) + DRPERSDYN("bwg")
+                                                dr("IR") = CDbl("0" & dr("IR")) + rowTw("bwg")
                                                 dr("anzIR") = CSng("0" & dr("anzIR")) + 1
                                             End If
                                         Else
-                                            dr("IR") = CDbl("0" & dr("IR")) + DRPERSDYN("bwg")
+                                            dr("IR") = CDbl("0" & dr("IR")) + rowTw("bwg")
                                             dr("anzIR") = CSng("0" & dr("anzIR")) + 1
                                         End If
                                     Else
-                                        dr("IR") = CDbl("0" & dr("IR")) + DRPERSDYN("bwg")
+                                        dr("IR") = CDbl("0" & dr("IR")) + rowTw("bwg")
                                         dr("anzIR") = CSng("0" & dr("anzIR")) + 1
                                     End If
 
                                 Case "Waise", "Waise (lebensl. Zahlung)"
-                                    dr("WA") = CDbl("0" & dr("WA")) + DRPERSDYN("bwg")
+                                    dr("WA") = CDbl("0" & dr("WA")) + rowTw("bwg")
                                     dr("anzwa") = CSng("0" & dr("anzwa")) + 1
                             End Select
                         End If
@@ -240,7 +238,7 @@ Partial Friend Class frmCrystalRpSmall
 
                     Next
                 Catch ex As Exception
-                    MsgBox("Fehler bei Person " & DRTW("id") & ": " & ex.Message, MsgBoxStyle.Information, Baustein.header)
+                    MsgBox("Fehler bei Person " & rowPerson("id") & ": " & ex.Message, MsgBoxStyle.Information, Baustein.header)
                 End Try
             Next
 
@@ -249,12 +247,12 @@ Partial Friend Class frmCrystalRpSmall
             Dim drd As DataRow
 
 
-            For Each DRTW In dtmd.Rows
+            For Each rowQuelle As DataRow In dtmd.Rows
                 drd = dsrs.Tables("mandant").NewRow
                 ' Every column of the target mandant table must exist in the source, otherwise the
                 ' copy throws.
                 For Each dc As DataColumn In dsrs.Tables("mandant").Columns
-                    drd(dc.Caption) = DRTW(dc.Caption)
+                    drd(dc.Caption) = rowQuelle(dc.Caption)
                 Next
                 dsrs.Tables("mandant").Rows.Add(drd)
             Next
@@ -263,13 +261,13 @@ Partial Friend Class frmCrystalRpSmall
             mds.Add("Select * from prognose", "prognose", False, Nothing, False)
             dtmd = mds.DataTable("prognose")
 
-            For Each DRTW In dtmd.Rows
+            For Each rowQuelle As DataRow In dtmd.Rows
 
                 drd = dsrs.Tables("prognose").NewRow
                 For Each dc As DataColumn In dsrs.Tables("prognose").Columns
                     ' Only columns present in both tables are copied. The rest stay empty.
                     If dtmd.Columns.Contains(dc.Caption) Then
-                        drd(dc.Caption) = DRTW(dc.Caption)
+                        drd(dc.Caption) = rowQuelle(dc.Caption)
                     End If
                 Next
                 dsrs.Tables("prognose").Rows.Add(drd)

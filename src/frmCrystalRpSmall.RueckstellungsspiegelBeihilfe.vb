@@ -264,7 +264,7 @@ Partial Class frmCrystalRpSmall
     ''' <summary>
     ''' Turns report options on or off from the parameter string stored for the chosen report file.
     ''' </summary>
-    Private Sub handleChekboxes(ByVal title As String)
+    Private Sub handleCheckboxes(ByVal title As String)
         Dim parameter As String
         ' The report name is the part of the path after the last backslash. A title ending in a
         ' backslash gives an empty name, and the controls stay unchanged.
