@@ -26,42 +26,37 @@ Module TORLALIN
 
 
     Friend Function getHochrechnungMDS(ByVal mid As Long, ByVal jeMandant As Boolean) As DataSet
-        Dim ergTexte As New dsTORLALIN
-        Dim dtErg As DataTable = ergTexte.Tables(0)
+        Dim dsErg As New dsTORLALIN
+        Dim dtErg As DataTable = dsErg.Tables(0)
 
         Dim rowErg As DataRow
         Dim maDr() As DataRow
         Dim perDr() As DataRow
-        Dim erstesJahr As Integer
-        Dim mdsTORLALIN As clsMultiDS
         Dim mandant As Long
         Dim rowPerson As DataRow
-        Dim buf_JourStichtag As Date
+        Dim buf_ergStichtag As Date
         Dim buf_eintrittsdatum As Date
-        Dim buf_rentenFaktor As Single
-        Dim bufGehSt As String = PrConst.defProjektSpez
-        Dim clsTemp As clsMultiDS
-        Dim exErg As Exception
+        Dim bufRUFaktor As String = PrConst.defProjektSpez
+        Dim mdsRechengrundlagen As clsMultiDS
         Try
-            clsTemp = New clsMultiDS("SELECT RUFaktor FROM RechengrundlagenAllgemein", "RechnengrundlagenAllgemein", GlobalVars.hpr5Conn, False, Nothing, False)
-            If clsTemp.DataTable("RechnengrundlagenAllgemein").Rows.Count <> 0 Then
+            mdsRechengrundlagen = New clsMultiDS("SELECT RUFaktor FROM RechengrundlagenAllgemein", "RechengrundlagenAllgemein", GlobalVars.hpr5Conn, False, Nothing, False)
+            If mdsRechengrundlagen.DataTable("RechengrundlagenAllgemein").Rows.Count <> 0 Then
 
-                bufGehSt = clsTemp.DataTable("RechnengrundlagenAllgemein").Rows(0).Item(0)
+                bufRUFaktor = mdsRechengrundlagen.DataTable("RechengrundlagenAllgemein").Rows(0).Item(0)
 
             End If
 
-        Catch exErg
+        Catch ex As Exception
         End Try
 
 
         ' The rate is a percentage: 2 gives a factor of 1.02, so a bwg of 1000 is added as 1020.
         ' It comes from the first RUFaktor row, or stays at PrConst.defProjektSpez when the table
         ' is empty or the query fails.
-        Dim perwVersion As Double = CDbl(bufGehSt)
+        Dim ruFaktor As Double = CDbl(bufRUFaktor)
 
 
         Dim mdsPerson As clsMultiDS
-        Dim rowPerserg As DataRow
         If mid = -1 Then
             mdsPerson = New clsMultiDS("Select persnr,id,personengruppe,gebdat,renteab,mid  from person", "person", GlobalVars.hpr5Conn, False, Nothing, False)
             mdsPerson.Add("Select id,persid,bwg,twg,stichtag,alteramst from perstw where persid in (select id from person)", "perstw", False, Nothing, False)
@@ -74,24 +69,24 @@ Module TORLALIN
             mdsPerson.Add("Select * from mandant where id=" & mid, "mandant", False, Nothing, False)
         End If
         Dim rowMandant As DataRow
-        Dim tabDrittwirkung As DataTable = mdsPerson.DataTable("perstw")
+        Dim tabPerstw As DataTable = mdsPerson.DataTable("perstw")
 
         Dim viewErgebnis As DataView = mdsPerson.DataTable("perserg").DefaultView
         Dim erg As dsTORLALIN.MandantRow
         For Each rowMandant In mdsPerson.DataTable("mandant").Rows
-            erg = ergTexte.Mandant.NewMandantRow()
+            erg = dsErg.Mandant.NewMandantRow()
             erg.id = rowMandant.Item("id")
             erg.mandantName = rowMandant.Item("MandantName")
             erg.mitglied = rowMandant.Item("mitglied")
             erg.orgEinheit = "" & rowMandant.Item("orgEinheit")
-            ergTexte.Mandant.Rows.Add(erg)
+            dsErg.Mandant.Rows.Add(erg)
         Next
         For Each rowPerson In mdsPerson.DataTable("person").Rows
             Try
 
                 ' Any exception for a person drops that person's remaining dates and is shown with
                 ' the person's id. Amounts already added to the year rows stay.
-                perDr = tabDrittwirkung.Select("persid=" & rowPerson.Item("id"))
+                perDr = tabPerstw.Select("persid=" & rowPerson.Item("id"))
 
                 viewErgebnis.RowFilter = "persid=" & rowPerson.Item("id")
                 ' Persons without a result row are skipped. Only the first result row of the view
@@ -99,12 +94,12 @@ Module TORLALIN
                 If viewErgebnis.Count = 0 Then Continue For
 
                 buf_eintrittsdatum = getRentenEintrittsDatum(viewErgebnis(0).Item("ErgRenteAb"), rowPerson.Item("gebdat"))
-                buf_JourStichtag = viewErgebnis(0).Item("ergstichtag")
+                buf_ergStichtag = viewErgebnis(0).Item("ergstichtag")
                 For Each rowPerstw As DataRow In perDr
                     ' Only dates strictly after the valuation cutoff and strictly before cutoff
                     ' plus 21 years count. A cutoff of 31.12.2020 takes stichtag values from 2021
                     ' up to 30.12.2041.
-                    If rowPerstw.Item("stichtag") > buf_JourStichtag AndAlso rowPerstw.Item("stichtag") < DateAdd(DateInterval.Year, 21, buf_JourStichtag) Then
+                    If rowPerstw.Item("stichtag") > buf_ergStichtag AndAlso rowPerstw.Item("stichtag") < DateAdd(DateInterval.Year, 21, buf_ergStichtag) Then
                         mandant = rowPerson.Item("mid")
                         If jeMandant Then
 
@@ -153,35 +148,35 @@ Module TORLALIN
                                             ' The "0" prefix turns DBNull or an empty cell into 0.
                                             ' For an unsigned number it leaves the value
                                             ' unchanged, so "0" & "12.5" still reads 12.5.
-                                            rowErg("aktive") = CDbl("0" & rowErg("aktive")) + CDbl("0" & rowPerstw.Item("bwg")) * (1 + perwVersion / 100)
+                                            rowErg("aktive") = CDbl("0" & rowErg("aktive")) + CDbl("0" & rowPerstw.Item("bwg")) * (1 + ruFaktor / 100)
                                         End If
                                     Else
-                                        rowErg("aktive") = CDbl("0" & rowErg("aktive")) + CDbl("0" & rowPerstw.Item("twg")) * (1 + perwVersion / 100)
+                                        rowErg("aktive") = CDbl("0" & rowErg("aktive")) + CDbl("0" & rowPerstw.Item("twg")) * (1 + ruFaktor / 100)
                                     End If
                                     rowErg("anzaktive") = CSng("0" & rowErg("anzaktive")) + 1
                                 Else
-                                    rowErg("rentner") = CDbl("0" & rowErg("rentner")) + CDbl("0" & rowPerstw.Item("bwg")) * (1 + perwVersion / 100)
+                                    rowErg("rentner") = CDbl("0" & rowErg("rentner")) + CDbl("0" & rowPerstw.Item("bwg")) * (1 + ruFaktor / 100)
                                     rowErg("anzrentner") = CSng("0" & rowErg("anzrentner")) + 1
                                 End If
                             Case "ehem. Aktive(r)"
                                 If rowPerstw.Item("stichtag") < buf_eintrittsdatum Then
-                                    rowErg("unverfallbar") = CDbl("0" & rowErg("unverfallbar")) + CDbl("0" & rowPerstw.Item("bwg")) * (1 + perwVersion / 100)
+                                    rowErg("unverfallbar") = CDbl("0" & rowErg("unverfallbar")) + CDbl("0" & rowPerstw.Item("bwg")) * (1 + ruFaktor / 100)
                                     rowErg("anzunverfallbar") = CSng("0" & rowErg("anzunverfallbar")) + 1
                                 Else
-                                    rowErg("rentner") = CDbl("0" & rowErg("rentner")) + CDbl("0" & rowPerstw.Item("bwg")) * (1 + perwVersion / 100)
+                                    rowErg("rentner") = CDbl("0" & rowErg("rentner")) + CDbl("0" & rowPerstw.Item("bwg")) * (1 + ruFaktor / 100)
                                     rowErg("anzrentner") = CSng("0" & rowErg("anzrentner")) + 1
                                 End If
                             Case "Rentner(in)", "Versorgungsempfänger"
-                                rowErg("rentner") = CDbl("0" & rowErg("rentner")) + CDbl("0" & rowPerstw.Item("bwg")) * (1 + perwVersion / 100)
+                                rowErg("rentner") = CDbl("0" & rowErg("rentner")) + CDbl("0" & rowPerstw.Item("bwg")) * (1 + ruFaktor / 100)
                                 rowErg("anzrentner") = CSng("0" & rowErg("anzrentner")) + 1
                             Case "Witwe(r)"
-                                rowErg("witwen") = CDbl("0" & rowErg("witwen")) + CDbl("0" & rowPerstw.Item("bwg")) * (1 + perwVersion / 100)
+                                rowErg("witwen") = CDbl("0" & rowErg("witwen")) + CDbl("0" & rowPerstw.Item("bwg")) * (1 + ruFaktor / 100)
                                 rowErg("anzwitwen") = CSng("0" & rowErg("anzwitwen")) + 1
                             Case "Invalide"
-                                rowErg("rentner") = CDbl("0" & rowErg("rentner")) + CDbl("0" & rowPerstw.Item("bwg")) * (1 + perwVersion / 100)
+                                rowErg("rentner") = CDbl("0" & rowErg("rentner")) + CDbl("0" & rowPerstw.Item("bwg")) * (1 + ruFaktor / 100)
                                 rowErg("anzrentner") = CSng("0" & rowErg("anzrentner")) + 1
                             Case "Waise", "Waise (lebensl. Zahlung)"
-                                rowErg("rentner") = CDbl("0" & rowErg("rentner")) + CDbl("0" & rowPerstw.Item("bwg")) * (1 + perwVersion / 100)
+                                rowErg("rentner") = CDbl("0" & rowErg("rentner")) + CDbl("0" & rowPerstw.Item("bwg")) * (1 + ruFaktor / 100)
                                 rowErg("anzrentner") = CSng("0" & rowErg("anzrentner")) + 1
                         End Select
                     End If
@@ -193,7 +188,7 @@ Module TORLALIN
         Next
 
 
-        Return ergTexte
+        Return dsErg
 
 
     End Function
