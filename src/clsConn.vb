@@ -263,14 +263,13 @@ Imports SyraVan.HPRWFEncrypt
         pID.Direction = ParameterDirection.Output
         cmd.Parameters.Add(pName)
         cmd.Parameters.Add(pID)
-        Dim rowsAffected As Long
         Try
             With cmd
                 If .Connection.State = ConnectionState.Closed Then
                     .Connection.Open()
                 End If
                 .CommandType = CommandType.StoredProcedure
-                rowsAffected = .ExecuteNonQuery()
+                .ExecuteNonQuery()
 
             End With
             Return CType(pID.Value, Long)
@@ -312,7 +311,6 @@ Imports SyraVan.HPRWFEncrypt
             Next i
         End If
 
-        Dim returnVal As Object
         ' Results and failures follow CallSQL: the scalar, or the Exception object itself. The
         ' timeout here is 300 seconds.
         Try
@@ -322,9 +320,8 @@ Imports SyraVan.HPRWFEncrypt
                 End If
                 .CommandType = CommandType.StoredProcedure
                 .CommandTimeout = 300
-                returnVal = .ExecuteScalar()
+                Return .ExecuteScalar()
             End With
-            Return returnVal
         Catch ex As Exception
             Return ex
         Finally

@@ -248,7 +248,7 @@ L0:     Return False
         If dt.Rows.Count = 0 Then Exit Sub
         sB.Append("Insert into " + dt.TableName + "(")
         For Each dc As DataColumn In dt.Columns
-            If CType(dc, DataColumn).Caption.ToUpper <> "ID" Then sB.Append(dc.Caption + ",")
+            If dc.Caption.ToUpper <> "ID" Then sB.Append(dc.Caption + ",")
         Next
         sB.Remove(sB.Length() - 1, 1)
         sB.Append(")")
@@ -270,8 +270,7 @@ L0:     Return False
             End If
             anzZeilen += 1
             sB.Append("(")
-            For Each dc As DataColumn In dt.Columns
-                Dim myDC As DataColumn = CType(dc, DataColumn)
+            For Each myDC As DataColumn In dt.Columns
                 If myDC.Caption.ToUpper <> "ID" Then
                     Select Case myDC.DataType.Name
                         Case "Int64", "Int32", "Single", "Double", "Int16", "Decimal"
@@ -320,7 +319,7 @@ L0:     Return False
         If dt.Rows.Count = 0 Then Exit Sub
         sB.Append("Insert into " + dt.TableName + "(")
         For Each dc As DataColumn In dt.Columns
-            If CType(dc, DataColumn).Caption.ToUpper <> "ID" Then sB.Append(dc.Caption + ",")
+            If dc.Caption.ToUpper <> "ID" Then sB.Append(dc.Caption + ",")
         Next
         sB.Remove(sB.Length() - 1, 1)
         sB.Append(")")
@@ -342,8 +341,7 @@ L0:     Return False
             End If
             anzZeilen += 1
             sB.Append("(")
-            For Each dc As DataColumn In dt.Columns
-                Dim myDC As DataColumn = CType(dc, DataColumn)
+            For Each myDC As DataColumn In dt.Columns
                 If myDC.Caption.ToUpper <> "ID" Then
                     Select Case myDC.DataType.Name
                         Case "Int64", "Int32", "Single", "Double", "Int16", "Decimal"
@@ -392,12 +390,11 @@ L0:     Return False
     Private Function GetNextSeq(ByVal tName As String, Optional leaveConnOpen As Boolean = False) As Long
 
         Dim cmd As IDbCommand = GetCommand(Me.privProvider, "x_nextval", Me.privConn.Conn)
-        Dim pTable As IDataParameter = GetParameter(privProvider, "@sequence", 12, tName)
-        Dim pSeqID As IDataParameter = GetParameter(Me.privProvider, "@sequence_id", 0)
+        Dim pTable As IDataParameter = GetParameter(privProvider, "@sequence", SqlDbType.NVarChar, tName)
+        Dim pSeqID As IDataParameter = GetParameter(Me.privProvider, "@sequence_id", SqlDbType.BigInt)
         pSeqID.Direction = ParameterDirection.Output
         cmd.Parameters.Add(pTable)
         cmd.Parameters.Add(pSeqID)
-        Dim aRows As Integer
         Try
             With cmd
                 If Me.privTrans Is Nothing AndAlso .Connection.State = ConnectionState.Closed Then
@@ -405,7 +402,7 @@ L0:     Return False
                 End If
                 .Transaction = Me.privTrans
                 .CommandType = CommandType.StoredProcedure
-                aRows = .ExecuteNonQuery()
+                .ExecuteNonQuery()
             End With
             Return CLng(pSeqID.Value)
         Catch ex As Exception
