@@ -109,7 +109,7 @@ Module ReportDesc
     ''' file.
     ''' </summary>
     Private Sub readReportDesc4Doku()
-        Dim strdir As String, rptDoc As ReportDocument, repDesc As reportsDesc, rptFile As Integer
+        Dim strdir As String, rptDoc As ReportDocument, repDesc As reportsDesc, lastSlash As Integer
         Dim pFields As ParameterField
 
         rptDoc = New ReportDocument
@@ -128,9 +128,9 @@ Module ReportDesc
                     writer.Write(vbTab)
                     If Not (rptDoc.SummaryInfo.ReportTitle Is Nothing) AndAlso rptDoc.SummaryInfo.ReportTitle.Length > 0 Then
                         repDesc = New reportsDesc
-                        rptFile = strdir.LastIndexOf("\")
-                        If rptFile > -1 Then
-                            repDesc.fileName = strdir.Substring(rptFile + 1)
+                        lastSlash = strdir.LastIndexOf("\")
+                        If lastSlash > -1 Then
+                            repDesc.fileName = strdir.Substring(lastSlash + 1)
                         Else
                             repDesc.fileName = strdir
                         End If
@@ -190,12 +190,12 @@ Module ReportDesc
     Private Sub readReportDesc(Optional ByVal path As String = "reports")
 
 
-        Dim reportFile As String, hasHPR503 As Boolean, i As Integer, reportFullPath As String, pathLength As Integer
+        Dim reportFile As String, hasHPR503 As Boolean, i As Integer, pathLength As Integer
 
-        Dim retDataset As DataSet, repDesc As reportsDesc, foundIdx As Integer, Cancel As Boolean
+        Dim repDesc As reportsDesc, foundIdx As Integer
         Dim lastSlash As Integer
-        Dim allerZeilen() As String, zeilen() As String
-        Dim sqlString As String, availReportsList As String
+        Dim felder() As String
+        Dim availReportsList As String
         Dim rptDoc As ReportDocument = New ReportDocument
         ' Files in this list are never added by the folder scan.
         availReportsList = "hpr503.rpt;gutatext0.rpt;gutatext1.rpt;"
@@ -223,16 +223,16 @@ Module ReportDesc
                 repDesc = New reportsDesc
 
                 If reportsConfig(i).Length > 5 Then
-                    zeilen = reportsConfig(i).Split("|")
-                    If zeilen(0).ToLower = "hpr503.rpt" Then
+                    felder = reportsConfig(i).Split("|")
+                    If felder(0).ToLower = "hpr503.rpt" Then
                         hasHPR503 = True
                     End If
                     'ergebnis reduziert wird nicht mehr angezeigt
-                    If zeilen(1).Equals("ergebnis reduziert", StringComparison.CurrentCultureIgnoreCase) Then
+                    If felder(1).Equals("ergebnis reduziert", StringComparison.CurrentCultureIgnoreCase) Then
                         Continue For
                     End If
 
-                    repDesc.fileName = zeilen(0)
+                    repDesc.fileName = felder(0)
                     For foundIdx = 0 To dateien.Length - 1
                         'Wenn mandantenspezifische Berichte auffindbar sind
                         If String.Compare(GlobalVars.crx_lib & "\" & path & "\" & repDesc.fileName, dateien(foundIdx), True) = 0 Then
@@ -242,19 +242,19 @@ Module ReportDesc
                     ' The loop only runs to the end without a match when the file is gone. In that
                     ' case foundIdx equals dateien.Length and the stored entry is dropped.
                     If foundIdx < dateien.Length Then
-                        repDesc.Beschreibung = zeilen(1)
+                        repDesc.Beschreibung = felder(1)
                         ' Booleans are stored as "True"/"False". Any other text throws here and
                         ' ends the whole load in the outer Catch.
-                        repDesc.aktiv = CBool(zeilen(2))
-                        repDesc.ebene = zeilen(3)
-                        If zeilen.Length > 4 Then
+                        repDesc.aktiv = CBool(felder(2))
+                        repDesc.ebene = felder(3)
+                        If felder.Length > 4 Then
                             Try
-                                repDesc.headLine = zeilen(4)
+                                repDesc.headLine = felder(4)
                             Catch ex As Exception
 
                             End Try
                         End If
-                        If zeilen.Length > 6 Then repDesc.subject = zeilen(6)
+                        If felder.Length > 6 Then repDesc.subject = felder(6)
                         ''Reports in den Reportsdesc reinholen und hier festlegen
                         Select Case repDesc.fileName.ToUpper()
                             Case "HPR501.RPT"
@@ -313,8 +313,8 @@ Module ReportDesc
                                 repDesc.Beschreibung = If(Not GlobalVars.glob_beih, "Übersicht mit Zinsanteil PR", "Übersicht mit Zinsanteil PR/Beihilfe")
                                 repDesc.visible = True
                             Case Else
-                                If zeilen.Length > 5 Then
-                                    repDesc.visible = CBool(zeilen(5))
+                                If felder.Length > 5 Then
+                                    repDesc.visible = CBool(felder(5))
                                 Else
                                     repDesc.visible = True
                                 End If

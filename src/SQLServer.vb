@@ -96,7 +96,6 @@ Module sqlServer
 
     Friend Function doNewDatabase(server As String, db As String, authMode As String, userId As String) As clsConn
         Dim i As Integer
-        Dim frmLogin = New frmLogin
         Dim frmNewLogin As New frmLogin
         Dim newSQLConn As clsConn
         Dim servConn As clsConn

@@ -294,7 +294,7 @@ Public Class frmBestand
     Private Sub StartExport()
 
 
-        Dim tmp_kv_jahr As String = ""
+        Dim berechnungsJahr As String = ""
 
 
         Try
@@ -378,7 +378,7 @@ Public Class frmBestand
 
             Try
                 If IsDate(txtBerechnungsstichtag.Text) Then
-                    tmp_kv_jahr = CDate(txtBerechnungsstichtag.Text).Year
+                    berechnungsJahr = CDate(txtBerechnungsstichtag.Text).Year
                     If txtExpoPfad.Text.Trim = "" Then
 
                         MsgBox("Verzeichnis für Dateien angeben", MsgBoxStyle.Information, Baustein.header)
@@ -392,7 +392,7 @@ Public Class frmBestand
                 cmdCancel.Enabled = True
                 ' This stays "" when the Stichtag text is not a date; otherwise it holds the year
                 ' as text, e.g. 31.12.2023 gives "2023".
-                expoAss.berechnungsJahr = tmp_kv_jahr
+                expoAss.berechnungsJahr = berechnungsJahr
                 ' A new worker is created for each export; assigning the WithEvents field attaches
                 ' the Handles clauses to it.
                 Me.BackgroundWorker1 = New BackgroundWorker
@@ -555,7 +555,6 @@ Public Class frmBestand
     ''' FormClosing.
     ''' </summary>
     Friend Sub saveSettings()
-        Dim lez_berichtcmbKv As String
         Dim mysettings = My.Settings
         mysettings.anzTwZeilen = txtAnzJahre.Text
         mysettings.crxBeihilfe = chkBeihilfe.Checked
@@ -566,9 +565,7 @@ Public Class frmBestand
         mysettings.crxDruckdatum = chkDruckDatum.Checked
 
         mysettings.Anonymisieren = chkAnonymisieren.Checked
-        lez_berichtcmbKv = cmbReports.Text.Trim()
-
-        mysettings.LetzterReport = "Reports/" & lez_berichtcmbKv
+        mysettings.LetzterReport = "Reports/" & cmbReports.Text.Trim()
 
         ' Blank database or folder fields never overwrite the stored values.
         If txtDatenbank.Text.Trim <> "" Then

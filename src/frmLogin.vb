@@ -15,7 +15,7 @@ Friend Class frmLogin
     Dim privAuthMode As String
     Dim privUserId As String
     Dim privAction As String
-    Const noHPRDBFount As String = " Keinen HPR5 Bestand gefunden"
+    Const noHPRDBFound As String = " Keinen HPR5 Bestand gefunden"
     Const waitText As String = " Bitte warten..."
 
     ''' <summary>initialisiert das formular
@@ -93,9 +93,6 @@ Friend Class frmLogin
     Friend Sub do_login(username As String, password As String, server As String, db As String, action As String, _
                         Optional privauthmode As String = "", Optional encrypt As Boolean = False, _
                         Optional trustServerCertificate As Boolean = False)
-        Dim Regelwerk_Path As String
-        Regelwerk_Path = Trim(username)
-
         ' Created before the Try, so an exception from the constructor is not handled here and
         ' reaches the caller.
         Dim login As clsLogin = New clsLogin(username, password, server, db, privProvider, privauthmode, encrypt, trustServerCertificate)
@@ -110,26 +107,26 @@ Friend Class frmLogin
             login = Nothing
             If privAction = "Anmelden" Then
                 'prüfen, ob User Zugriffsberechtigung für db hat
-                Dim personExists
+                Dim berechtigung
                 ' Single quotes in the name are doubled so it stays one string literal inside the
                 ' SQL text.
-                personExists = privConn.CallSQL("select HAS_DBACCESS('" & CStr(privConn.db).Replace("'", "''") & "')", True, True)
+                berechtigung = privConn.CallSQL("select HAS_DBACCESS('" & CStr(privConn.db).Replace("'", "''") & "')", True, True)
                 ' CallSQL returns an SqlException object instead of throwing, so it is checked by
                 ' type name.
-                If TypeName(personExists) = "SqlException" Then
-                    MsgBox(personExists.message, vbExclamation, header)
+                If TypeName(berechtigung) = "SqlException" Then
+                    MsgBox(berechtigung.message, vbExclamation, header)
                     Exit Sub
                 End If
-                If personExists = 0 Then
+                If berechtigung = 0 Then
                     MsgBox("Keine Zugriffsberechtigung für Datenbank '" & privConn.db & "'", vbInformation, header)
                     Exit Sub
                 Else
                     ' db_owner counts as read access. Only non-owners also need db_datareader.
-                    personExists = privConn.CallSQL("select IS_ROLEMEMBER ('db_owner')", True, True)
-                    If personExists = 0 Then
+                    berechtigung = privConn.CallSQL("select IS_ROLEMEMBER ('db_owner')", True, True)
+                    If berechtigung = 0 Then
                         'prüfen, ob User datareader ist
-                        personExists = privConn.CallSQL("select IS_ROLEMEMBER ('db_datareader')", True, True)
-                        If personExists = 0 Then
+                        berechtigung = privConn.CallSQL("select IS_ROLEMEMBER ('db_datareader')", True, True)
+                        If berechtigung = 0 Then
                             MsgBox("Keine Leseberechtigung für Datenbank '" & privConn.db & "'", vbInformation, header)
                             Exit Sub
                         End If
@@ -226,10 +223,7 @@ Friend Class frmLogin
         If lProvider Is Nothing Then
             lProvider = "SQLCLIENT"
         End If
-        Dim Provider_TMP As String
-        Provider_TMP = lProvider.ToUpper
-
-        Select Case Provider_TMP
+        Select Case lProvider.ToUpper
             Case "JET"
                 privProvider = providerFactory.AdoNetProvider.JET
             Case "OLEDB"
@@ -249,11 +243,9 @@ Friend Class frmLogin
     ''' screen instead of closing the dialog.
     ''' </summary>
     Private Sub set_screen(ByVal modus As String)
-        Dim lmodus As String
         privScreenstatus = modus
 
-        lmodus = privScreenstatus
-        Select Case lmodus
+        Select Case modus
             Case "login" 'normaler Startzustand
 
                 If privBuf_server <> "" Then cmbServer.Text = privBuf_server
@@ -302,9 +294,7 @@ Friend Class frmLogin
     End Sub
     Private Function do_aenderungen() As Boolean
         Dim ret As Boolean
-        Dim meldung As Integer
         do_aenderungen = False
-        meldung = 0
         'die Änderungsroutine stößt bisher ohne Benutzerbestätigung die Änderung an.
         ' Die Prüfung der Änderung beschränkt sich darauf, dass die zwei eingegebenen Kennworte gleich sind.
 
@@ -324,7 +314,6 @@ Friend Class frmLogin
     End Function
 
     Private Function do_pwaen() As Boolean
-        Dim ErrorException As Exception
         Dim Param(1, 3) As Object
         Dim ret
 
@@ -345,8 +334,7 @@ Friend Class frmLogin
         ' returned Exception or a value above 0 counts as failure.
         ret = privConn.CallSQL("exec sp_password '" & Me.txtPWD.Text.Replace("'", "''") & "', '" & Me.cmbServer.Text.Replace("'", "''") & "'", False, False)
         If TypeOf ret Is Exception Then
-            ErrorException = ret
-            MsgBox(ErrorException.Message, MsgBoxStyle.Information)
+            MsgBox(ret.Message, MsgBoxStyle.Information)
             Return False
         End If
         If ret > 0 Then
@@ -531,7 +519,7 @@ Friend Class frmLogin
                 dblist = sqlServer.getDBList(lconn)
                 cmbDBList.Items.Clear()
                 If dblist.Count = 0 Then
-                    cmbDBList.Items.Add(noHPRDBFount)
+                    cmbDBList.Items.Add(noHPRDBFound)
                 Else
                     For i = 1 To dblist.Count
                         cmbDBList.Items.Add(dblist.Item(i))
@@ -550,13 +538,11 @@ Friend Class frmLogin
     End Sub
 
     Private Sub cmbDBList_DropDownClosed(sender As Object, e As EventArgs) Handles cmbDBList.DropDownClosed
-        Dim lCombo As String
         cmbDBList.Width = 19
         cmbDBList.Left = 313
-        lCombo = cmbDBList.Text
-        Select Case lCombo
+        Select Case cmbDBList.Text
             ' Placeholder entries must not end up as a database name.
-            Case noHPRDBFount, waitText
+            Case noHPRDBFound, waitText
                 txtDB_pwbest.Text = ""
             Case Else
                 txtDB_pwbest.Text = cmbDBList.Text
