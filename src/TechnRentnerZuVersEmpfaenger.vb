@@ -20,10 +20,8 @@ Friend Module TechnRentnerZuVersEmpfaenger
         Dim strPersonengruppe As String
         Dim strZulage As String
         Dim renteDatum As DateTime
-        Dim qryResult As Integer
         Dim renteAbJahre As Integer
         Dim gebDat As Date
-        Dim beamtDatum As DateTime
 
         ' RentenBeginn = Geburtsdatum + renteAb
         If id <> -1 Then ' alle Mandanten = -1
@@ -39,7 +37,6 @@ Friend Module TechnRentnerZuVersEmpfaenger
         'rente45DJ = 0 10,8% und ohne DJ
         Dim rente45DJ = get45DJ(mds)
 
-        beamtDatum = stichtag
         Dim result As Integer
         For Each row As DataRow In mds.DataTable("Person").Rows
             ' Persons without a birth date are never reported.
@@ -56,7 +53,7 @@ Friend Module TechnRentnerZuVersEmpfaenger
                     'Stand: 27.11.2014, entsprechend der Besprechung: renteAb immer beachten--------------
                     renteAbJahre = row("RenteAb")
                     renteDatum = gebDat.AddYears(renteAbJahre)
-                    result = renteDatum.CompareTo(beamtDatum)
+                    result = renteDatum.CompareTo(stichtag)
                     ' Inclusive: a person reaching the age exactly on stichtag is counted.
                     If result <= 0 Then
                         lstTechnRentner.Add(row("ID"))

@@ -326,7 +326,7 @@ Partial Friend Class frmCrystalRpSmall
 	Private Sub txtAnzJahre_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtAnzJahre.KeyPress
 		' Digits, backspace (8), Ctrl+V (22) and Ctrl+C (3) pass, and so do lowercase v, c and x.
 		' Every other key is dropped.
-		If ("1234567890" & ChrW(8) & ChrW(22) & ChrW(3) & "vcx").IndexOf(e.KeyChar) = -1 Then e.Handled = True
+		If PrConst.numericKeys.IndexOf(e.KeyChar) = -1 Then e.Handled = True
 	End Sub
 	
 	''' <summary>

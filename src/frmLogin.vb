@@ -558,9 +558,8 @@ Friend Class frmLogin
     Private Sub txtDB_pwbest_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtDB_pwbest.KeyPress
         ' Digits, backspace, Ctrl+V and Ctrl+C always pass. Letters A–Z/a–z, space and underscore
         ' pass too. Everything else is swallowed, including umlauts.
-        Const ok As String = "1234567890" & ChrW(8) & ChrW(22) & ChrW(3) & "vcx"
         Dim c As Integer
-        If ok.IndexOf(e.KeyChar) > -1 Then Exit Sub
+        If PrConst.numericKeys.IndexOf(e.KeyChar) > -1 Then Exit Sub
         c = Asc(e.KeyChar)
         Select Case c
             Case 32, 95 'space und underline
