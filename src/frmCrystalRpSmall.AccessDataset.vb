@@ -123,7 +123,7 @@ Partial Friend Class frmCrystalRpSmall
         Dim mds As clsMultiDS = Nothing
         Dim PerVekSQL As String
         Dim where As String
-        Dim col As New Collection
+        Dim reportTables As New Collection
         Dim t As Table
         Dim aktMID As Long
         Dim mdt As DataTable
@@ -152,17 +152,17 @@ Partial Friend Class frmCrystalRpSmall
             ' Table names are the keys, so each is added only once. A name used again in a
             ' subreport is skipped, because adding a key twice throws.
             For Each t In reportDocument.Database.Tables
-                col.Add(t.Name, t.Name)
+                reportTables.Add(t.Name, t.Name)
             Next
             For Each subReport As ReportDocument In reportDocument.Subreports
                 For Each t In subReport.Database.Tables
-                    If Not col.Contains(t.Name) Then
-                        col.Add(t.Name, t.Name)
+                    If Not reportTables.Contains(t.Name) Then
+                        reportTables.Add(t.Name, t.Name)
                     End If
                 Next
             Next
             ' A report that uses Vektoren also gets PersVek loaded, unless it uses PersVek itself.
-            If col.Contains("Vektoren") AndAlso Not col.Contains("PersVek") Then col.Add("PersVek", "PersVek")
+            If reportTables.Contains("Vektoren") AndAlso Not reportTables.Contains("PersVek") Then reportTables.Add("PersVek", "PersVek")
             ' PersSort "N" sorts persons by PersNr. Any other value, including the default "A",
             ' sorts by Name.
             Select Case Settings.getSysPar("PersSort", "A")
@@ -181,7 +181,7 @@ Partial Friend Class frmCrystalRpSmall
                     mds.Add("Select * from PersDyn", "PersDyn", False, Nothing, True)
                     'Optimierung
                     'Prüfen, ob PersTW für RV-Daten benötigt wird
-                    If col.Contains("PersTW") Then
+                    If reportTables.Contains("PersTW") Then
                         zzjahre = Settings.getSysPar("AnzTeilwertZeilen", "5")
                         ' Loads only PersTW rows with bwg>0 from the person's ergstichtag onward,
                         ' for fewer than zzjahre calendar years. With a result year Y and the
@@ -190,16 +190,16 @@ Partial Friend Class frmCrystalRpSmall
                                 & "and ( stichtag >= (Select ergstichtag from perserg where perserg.PersId = tw.persid)) order BY Stichtag", "PersTW", False, Nothing, True)
                     End If
                     ' Each optional table is queried only when some report or subreport uses it.
-                    If col.Contains("PersErg") Then mds.Add("Select * from PersErg", "PersErg", False, Nothing, True)
-                    If col.Contains("PersErg2") Then mds.Add("Select * from PersErg2", "PersErg2", False, Nothing, True)
-                    If col.Contains("PersVek") Then mds.Add("Select * from PersVek order by VektorArt,Jahr ", "PersVek", False, Nothing, True)
-                    If col.Contains("PersTZ") Then mds.Add("Select * from PersTZ order by jahr", "PersTZ", False, Nothing, True)
-                    If col.Contains("persergzinsen") Then mds.Add("Select * from PersErgZinsen order by jahr", "Persergzinsen", False, Nothing, True)
-                    If col.Contains("PersJub") Then mds.Add("Select * from PersJub order by jahr", "PersJub", False, Nothing, True)
+                    If reportTables.Contains("PersErg") Then mds.Add("Select * from PersErg", "PersErg", False, Nothing, True)
+                    If reportTables.Contains("PersErg2") Then mds.Add("Select * from PersErg2", "PersErg2", False, Nothing, True)
+                    If reportTables.Contains("PersVek") Then mds.Add("Select * from PersVek order by VektorArt,Jahr ", "PersVek", False, Nothing, True)
+                    If reportTables.Contains("PersTZ") Then mds.Add("Select * from PersTZ order by jahr", "PersTZ", False, Nothing, True)
+                    If reportTables.Contains("persergzinsen") Then mds.Add("Select * from PersErgZinsen order by jahr", "Persergzinsen", False, Nothing, True)
+                    If reportTables.Contains("PersJub") Then mds.Add("Select * from PersJub order by jahr", "PersJub", False, Nothing, True)
                     ' If persanrgrv fails to load, the error is swallowed and the report runs
                     ' without that table.
                     Try
-                        If col.Contains("persanrgrv") Then mds.Add("Select * from persanrgrv", "persanrgrv", False, Nothing, True)
+                        If reportTables.Contains("persanrgrv") Then mds.Add("Select * from persanrgrv", "persanrgrv", False, Nothing, True)
                     Catch ex As Exception
                     End Try
                     where = ""
@@ -210,20 +210,20 @@ Partial Friend Class frmCrystalRpSmall
                     mds.Add("Select * from PersDyn where persid in( select id from person where mid in (" & mid & "))", "PersDyn", False, Nothing, True)
                     'Optimierung
                     'Prüfen, ob PersTW für RV-Daten benötigt wird
-                    If col.Contains("PersTW") Then
+                    If reportTables.Contains("PersTW") Then
                         Debug.Print(" in Mandant FillAccessDataSet in if PErsTw")
                         zzjahre = Settings.getSysPar("AnzTeilwertZeilen", "5")
                         mds.Add("Select * from PersTW tw where bwg>0 and ( year(Stichtag)< " & zzjahre & " + year((Select ergstichtag from perserg where perserg.PersId = tw.persid))) " _
                                 & "and ( stichtag >= (Select ergstichtag from perserg where perserg.PersId = tw.persid)) order BY Stichtag", "PersTW", False, Nothing, True)
                     End If
-                    If col.Contains("PersErg") Then mds.Add("Select * from PersErg where persid in(select id from person where mid in (" & mid & "))", "PersErg", False, Nothing, True)
-                    If col.Contains("PersErg2") Then mds.Add("Select * from PersErg2 where persid in(select id from person where mid in (" & mid & "))", "PersErg2", False, Nothing, True)
-                    If col.Contains("PersVek") Then mds.Add("Select * from PersVek where persid in(select id from person where mid in (" & mid & ")) order by VektorArt,Jahr ", "PersVek", False, Nothing, True)
-                    If col.Contains("PersTZ") Then mds.Add("Select * from PersTZ where persid in(select id from person where mid in (" & mid & ") ) order by jahr", "PersTZ", False, Nothing, True)
-                    If col.Contains("persergzinsen") Then mds.Add("Select * from PersErgZinsen where persid in (SELECT id from person where mid in (" & mid & ")) order by jahr", "Persergzinsen", False, Nothing, True)
-                    If col.Contains("PersJub") Then mds.Add("Select * from PersJub where persid in( select id from person where mid in (" & mid & ") ) order by jahr", "PersJub", False, Nothing, True)
+                    If reportTables.Contains("PersErg") Then mds.Add("Select * from PersErg where persid in(select id from person where mid in (" & mid & "))", "PersErg", False, Nothing, True)
+                    If reportTables.Contains("PersErg2") Then mds.Add("Select * from PersErg2 where persid in(select id from person where mid in (" & mid & "))", "PersErg2", False, Nothing, True)
+                    If reportTables.Contains("PersVek") Then mds.Add("Select * from PersVek where persid in(select id from person where mid in (" & mid & ")) order by VektorArt,Jahr ", "PersVek", False, Nothing, True)
+                    If reportTables.Contains("PersTZ") Then mds.Add("Select * from PersTZ where persid in(select id from person where mid in (" & mid & ") ) order by jahr", "PersTZ", False, Nothing, True)
+                    If reportTables.Contains("persergzinsen") Then mds.Add("Select * from PersErgZinsen where persid in (SELECT id from person where mid in (" & mid & ")) order by jahr", "Persergzinsen", False, Nothing, True)
+                    If reportTables.Contains("PersJub") Then mds.Add("Select * from PersJub where persid in( select id from person where mid in (" & mid & ") ) order by jahr", "PersJub", False, Nothing, True)
                     Try
-                        If col.Contains("persanrgrv") Then mds.Add("Select * from persanrgrv where persid in( select id from person where mid in (" & mid & "))", "persanrgrv", False, Nothing, True)
+                        If reportTables.Contains("persanrgrv") Then mds.Add("Select * from persanrgrv where persid in( select id from person where mid in (" & mid & "))", "persanrgrv", False, Nothing, True)
                     Catch ex As Exception
                     End Try
                     ' This filter is used only by the Vektoren query.
@@ -248,23 +248,23 @@ Partial Friend Class frmCrystalRpSmall
                         ' query read actual rows.
                         mds = New clsMultiDS("Select * from Person where 1=2 order by " & SortF, "Person", GlobalVars.hpr5Conn, False, Nothing, True)
                         mds.Add("Select * from PersDyn where 1=2", "PersDyn", False, Nothing, True)
-                        If col.Contains("PersTW") Then
+                        If reportTables.Contains("PersTW") Then
                             mds.Add("Select * from PersTW where 1=2", "PersTW", False, Nothing, True)
                         End If
-                        If col.Contains("PersErg") Then mds.Add("Select * from PersErg where 1=2", "PersErg", False, Nothing, True)
-                        If col.Contains("PersErg2") Then mds.Add("Select * from PersErg2 where 1=2", "PersErg2", False, Nothing, True)
-                        If col.Contains("PersVek") Then mds.Add("Select * from PersVek where 1=2", "PersVek", False, Nothing, True)
-                        If col.Contains("PersTZ") Then mds.Add("Select * from PersTZ where 1=2", "PersTZ", False, Nothing, True)
-                        If col.Contains("Mandant") Then
+                        If reportTables.Contains("PersErg") Then mds.Add("Select * from PersErg where 1=2", "PersErg", False, Nothing, True)
+                        If reportTables.Contains("PersErg2") Then mds.Add("Select * from PersErg2 where 1=2", "PersErg2", False, Nothing, True)
+                        If reportTables.Contains("PersVek") Then mds.Add("Select * from PersVek where 1=2", "PersVek", False, Nothing, True)
+                        If reportTables.Contains("PersTZ") Then mds.Add("Select * from PersTZ where 1=2", "PersTZ", False, Nothing, True)
+                        If reportTables.Contains("Mandant") Then
                             mid = nurIds(actMandant)
                             ' Only these four client columns are loaded for a person report.
                             mds.Add("Select id,MandantName,mitglied,Orgeinheit from Mandant where id in (" & mid & ") order by Mitglied,MandantName", "Mandant", False, Nothing, True)
                         End If
-                        If col.Contains("persergzinsen") Then mds.Add("Select * from PersErgZinsen where 1=2", "Persergzinsen", False, Nothing, True)
-                        If col.Contains("PersJub") Then mds.Add("Select * from PersJub where 1=2", "PersJub", False, Nothing, True)
-                        If col.Contains("Prognose") Then mds.Add("Select * from Prognose where 1=2", "Prognose", False, Nothing, True)
+                        If reportTables.Contains("persergzinsen") Then mds.Add("Select * from PersErgZinsen where 1=2", "Persergzinsen", False, Nothing, True)
+                        If reportTables.Contains("PersJub") Then mds.Add("Select * from PersJub where 1=2", "PersJub", False, Nothing, True)
+                        If reportTables.Contains("Prognose") Then mds.Add("Select * from Prognose where 1=2", "Prognose", False, Nothing, True)
                         Try
-                            If col.Contains("PersAnrGRV") Then mds.Add("Select * from PersAnrGRV where 1=2", "PersAnrGRV", False, Nothing, True)
+                            If reportTables.Contains("PersAnrGRV") Then mds.Add("Select * from PersAnrGRV where 1=2", "PersAnrGRV", False, Nothing, True)
                         Catch ex As Exception
                         End Try
 
@@ -284,7 +284,7 @@ Partial Friend Class frmCrystalRpSmall
             End Select
 
             Try
-                If col.Contains("Vektoren") Then
+                If reportTables.Contains("Vektoren") Then
 
                     ' Turns PersVek into one row per distinct persid and Jahr, with columns Ar,
                     ' Arh, Ir, Irh, Hr and Sg taken from the vector of that type. The left joins

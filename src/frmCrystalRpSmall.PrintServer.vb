@@ -13,7 +13,7 @@ Partial Friend Class frmCrystalRpSmall
         Dim hstr As String = ""
         Dim hMandanten As String
         Dim mds As clsMultiDS = Nothing
-        Dim hcoll As New Collection
+        Dim reportTables As New Collection
 
 
         Try
@@ -33,7 +33,7 @@ Partial Friend Class frmCrystalRpSmall
                 End If
             End If
             For Each hTbl As Table In reportDocument.Database.Tables
-                hcoll.Add(hTbl.Name, hTbl.Name, Nothing, Nothing)
+                reportTables.Add(hTbl.Name, hTbl.Name, Nothing, Nothing)
             Next
 
             Dim hsubreport As ReportDocument
@@ -43,15 +43,15 @@ Partial Friend Class frmCrystalRpSmall
                     ' A Collection throws on a duplicate key, and subreports may reuse table names
                     ' already collected. Collection keys compare case-insensitively, so
                     ' "persergzinsen" also matches "PersErgZinsen".
-                    If Not hcoll.Contains(hTbl.Name) Then
-                        hcoll.Add(hTbl.Name, hTbl.Name, Nothing, Nothing)
+                    If Not reportTables.Contains(hTbl.Name) Then
+                        reportTables.Add(hTbl.Name, hTbl.Name, Nothing, Nothing)
                     End If
                 Next
             Next
             ' The Vektoren table is built from PersVek, so PersVek must be loaded whenever
             ' Vektoren is used, and it is added once.
-            If hcoll.Contains("Vektoren") AndAlso Not hcoll.Contains("PersVek") Then
-                hcoll.Add("PersVek", "PersVek", Nothing, Nothing)
+            If reportTables.Contains("Vektoren") AndAlso Not reportTables.Contains("PersVek") Then
+                reportTables.Add("PersVek", "PersVek", Nothing, Nothing)
             End If
 
             Dim orderFieldName As String
@@ -104,49 +104,49 @@ Partial Friend Class frmCrystalRpSmall
                     Try
                         mds = New clsMultiDS("Select * from Person where id in (" & personenIDsliste & ")" & hstr & " order by " & orderFieldName, "Person", hpr5Conn, False, Nothing, True)
                         mds.Add("Select * from PersDyn where Persid in (" & personenIDsliste & ") order by PersId", "PersDyn", False, Nothing, True)
-                        If hcoll.Contains("PersErg") Then
+                        If reportTables.Contains("PersErg") Then
                             mds.Add("Select * from PersErg where Persid in (" & personenIDsliste & ")", "PersErg", False, Nothing, True)
                         End If
-                        If hcoll.Contains("PersTW") Then
+                        If reportTables.Contains("PersTW") Then
                             mds.Add("Select * from PersTW where Persid in (" & personenIDsliste & ") order by Stichtag", "PersTW", False, Nothing, True)
                             ' If there is no PersTW row but a loaded result exists, one row for the
                             ' first result's person, dated at its ErgStichtag, is added, so that
                             ' table is not empty in the report.
-                            If (mds.DataTable("Perstw").Rows.Count = 0) AndAlso hcoll.Contains("PersErg") AndAlso (mds.DataTable("PersErg").Rows.Count > 0) Then
+                            If (mds.DataTable("Perstw").Rows.Count = 0) AndAlso reportTables.Contains("PersErg") AndAlso (mds.DataTable("PersErg").Rows.Count > 0) Then
                                 newRow = mds.DataTable("Perstw").NewRow()
                                 newRow.Item("Persid") = mds.DataTable("PersErg").Rows(0).Item("Persid")
                                 newRow.Item("Stichtag") = mds.DataTable("PersErg").Rows(0).Item("ErgStichtag")
                                 mds.DataTable("Perstw").Rows.Add(newRow)
                             End If
                         End If
-                        If hcoll.Contains("PersErg2") Then
+                        If reportTables.Contains("PersErg2") Then
                             mds.Add("Select * from PersErg2 where Persid in (" & personenIDsliste & ") ", "PersErg2", False, Nothing, True)
                         End If
 
-                        If hcoll.Contains("PersVek") Then
+                        If reportTables.Contains("PersVek") Then
                             mds.Add("Select * from PersVek where Persid in (" & personenIDsliste & ")order by VektorArt,Jahr ", "PersVek", False, Nothing, True)
                         End If
-                        If hcoll.Contains("PersTZ") Then
+                        If reportTables.Contains("PersTZ") Then
                             mds.Add("Select * from PersTZ where Persid in (" & personenIDsliste & ")order by jahr", "PersTZ", False, Nothing, True)
                         End If
 
-                        If hcoll.Contains("Mandant") Then
+                        If reportTables.Contains("Mandant") Then
                             hMandanten = sqlIdList(actMandant)
                             mds.Add("Select id,MandantName,mitglied,Orgeinheit from Mandant where id in (" & hMandanten & ") order by Mitglied,MandantName", "Mandant", False, Nothing, True)
                         End If
-                        If hcoll.Contains("persergzinsen") Then
+                        If reportTables.Contains("persergzinsen") Then
                             mds.Add("Select * from PersErgZinsen where Persid in (" & personenIDsliste & ") order by jahr", "Persergzinsen", False, Nothing, True)
                         End If
-                        If hcoll.Contains("PersJub") Then
+                        If reportTables.Contains("PersJub") Then
                             mds.Add("Select * from PersJub where Persid in (" & personenIDsliste & ")order by Jahr ", "PersJub", False, Nothing, True)
                         End If
-                        If hcoll.Contains("Prognose") Then
+                        If reportTables.Contains("Prognose") Then
                             mds.Add("Select * from Prognose where id in (" & personenIDsliste & ")order by Id ", "Prognose", False, Nothing, True)
                         End If
                         ' An error while loading PersAnrGRV is ignored, and the data is returned
                         ' without that table.
                         Try
-                            If hcoll.Contains("PersAnrGRV") Then
+                            If reportTables.Contains("PersAnrGRV") Then
                                 mds.Add("Select * from PersAnrGRV where id in (" & personenIDsliste & ")", "PersAnrGRV", False, Nothing, True)
                             End If
                         Catch ex As Exception
@@ -168,7 +168,7 @@ Partial Friend Class frmCrystalRpSmall
             End Select
 
             Try 'die Personendynamiken aufbereiten
-                If (hcoll.Contains("PersVek")) Then
+                If (reportTables.Contains("PersVek")) Then
                     Dim selectString As String
                     ' Pivots PersVek into one row per person and year, with the columns Ar, Arh,
                     ' Ir, Irh, Hr and Sg taken from the rows of that VektorArt. The left joins
